@@ -402,9 +402,9 @@ Public Class HorizonalImage
 			g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
 			' Converts pixels to hundredths of an inch. For example, 380 px at 96 dpi gives 395.8,
 			' truncated to 395, which is later × 14.4 = 5688 twips.
-			Dim wid As Single = width * 100 / img.HorizontalResolution
+			Dim wid As Single = width * 100 / g.DpiX
 			width = Math.Truncate(wid)
-			wid = height * 100 / img.VerticalResolution
+			wid = height * 100 / g.DpiY
 			height = Math.Truncate(wid)
 
 			Dim marginBounds As New Rectangle(0, 0, width, height)

@@ -576,7 +576,7 @@ Public Class LongSentenceFillingPreviwe
         Dim mondaiFolderPath As String
         Dim candidate() As String = getWordConditions(_condition.絞込み条件１)
 
-        mondaiFolderPath = TSCommon.get_QuestionFolderPath(_condition.書籍インストール状況, _
+        mondaiFolderPath = TSCommon.QuestionFolderPath(_condition.書籍インストール状況, _
                                                            _condition.科目, _
                                                            _condition.書籍コード, _
                                                            _condition.書籍バージョン, _
@@ -640,7 +640,7 @@ Public Class LongSentenceFillingPreviwe
                 cardNum = _condition.総出題数
             End If
 
-            mondaiFolderPath = TSCommon.get_QuestionFolderPath(_condition.書籍インストール状況, _
+            mondaiFolderPath = TSCommon.QuestionFolderPath(_condition.書籍インストール状況, _
                                                                _condition.科目, _
                                                                _condition.書籍コード, _
                                                                _condition.書籍バージョン, _

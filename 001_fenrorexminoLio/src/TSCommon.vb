@@ -671,7 +671,7 @@ System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpszShortPath As Sys
     ''' <returns>問題データ行</returns>
     Public Shared Function GetMondaiData(ByVal mondaiNo As Integer) As System.Data.DataTable
 
-        Dim dBConnection As New System.Data.OleDb.OleDbConnection()
+        Dim dBConnection As System.Data.OleDb.OleDbConnection = Nothing
         Dim dBCommand As System.Data.OleDb.OleDbCommand
         Dim returnDataTable As New System.Data.DataTable
 
@@ -692,14 +692,14 @@ System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpszShortPath As Sys
                 Return Nothing
             End If
 
+            Try
             ' The Jet text driver takes the folder as the data source and the file name as the
             ' table name. HDR=YES makes the first line the column names.
+            dBConnection = New System.Data.OleDb.OleDbConnection()
             dBConnection.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0" + _
             ";Data Source=" + questionPath + "\;Extended Properties=""Text;HDR=YES;Read-only=TRUE;FMT=Delimited"""
 
             dBCommand = dBConnection.CreateCommand
-
-            Try
 
                 dBCommand.CommandText = sql.ToString()
 
@@ -733,10 +733,10 @@ System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpszShortPath As Sys
             Finally
                 ' Runs on both the Jet path and the fallback path. Close on a connection that
                 ' never opened does not throw.
-                dBConnection.Close()
+                dBConnection?.Close()
 
-                dBCommand.Dispose()
-                dBConnection.Dispose()
+                dBCommand?.Dispose()
+                dBConnection?.Dispose()
 
             End Try
 

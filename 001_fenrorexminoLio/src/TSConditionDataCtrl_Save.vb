@@ -88,7 +88,7 @@ Partial Public Class TSConditionDataCtrl_Save
     ''' </summary>
     Private Function CreateFilePath(subjectId As Subject.Id, bookCd As String, bookVersion As String, timeStamp As String) As String
         '書籍フォルダのパス
-        Dim bookFolder = TSCommon.get_BookFolderPath(True, subjectId, bookCd, bookVersion)
+        Dim bookFolder = TSCommon.BookFolderPath(True, subjectId, bookCd, bookVersion)
 
         'テンプレートXML名
         Dim strFileName As String = "yyyymmddhhmmss_saveCondition.xml"

@@ -89,18 +89,19 @@ Public Class TSMaterialListLoader
        End Function
 
        Private Function LoadData(ByVal dataPath As String, ByVal dataName As String) As DataTable
-           Dim cn As New System.Data.OleDb.OleDbConnection
+           Dim cn As System.Data.OleDb.OleDbConnection = Nothing
            Dim cmd As OleDb.OleDbCommand
 
            Dim dtl As New DataTable
            Dim sql As New System.Text.StringBuilder
            sql.AppendLine(" SELECT * FROM [" & Replace(dataName, "]", "") & "] order by 1, 2")
            Try
+               Try
                ' The Jet text driver treats the folder as the database and the file name as the
                ' table. The first line holds the column names.
+               cn = New System.Data.OleDb.OleDbConnection
                cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dataPath & "\;Extended Properties=""Text;HDR=YES;Read-only=TRUE;FMT=Delimited"""
                cmd = cn.CreateCommand
-               Try
                    cmd.CommandText = sql.ToString
                    cn.Open()
                    Dim adp As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(cmd)
@@ -139,9 +140,9 @@ Public Class TSMaterialListLoader
                        Throw eff
                    End Try
                Finally
-                   cn.Close()
-                   cmd.Dispose()
-                   cn.Dispose()
+                   cn?.Close()
+                   cmd?.Dispose()
+                   cn?.Dispose()
                End Try
 
            Catch ex As System.Exception

@@ -175,7 +175,7 @@ Public Class TSMiniTestFileLoader
             '----------------------------------------------------------
             Console.WriteLine("SQL開始 --- " & Format(Now(), "HH:mm:ss.fff"))
 
-            Dim cn As New OleDb.OleDbConnection
+            Dim cn As OleDb.OleDbConnection = Nothing
             Dim dt2 As New Data.DataTable
 
             '------------------------ SQL ------------------------
@@ -191,9 +191,11 @@ Public Class TSMiniTestFileLoader
                 If Not File.Exists(Path.Combine(_mondaiRootPath, dataName)) Then Return Nothing
                 ' Data Source is the folder, not the file. HDR=YES takes the first line as
                 ' column names.
-                cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + _mondaiRootPath + "\;Extended Properties=""Text;HDR=YES;Read-only=TRUE;FMT=Delimited"""
-                Dim cmd As OleDb.OleDbCommand = cn.CreateCommand
+                Dim cmd As OleDb.OleDbCommand = Nothing
                 Try
+                cn = New OleDb.OleDbConnection
+                cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + _mondaiRootPath + "\;Extended Properties=""Text;HDR=YES;Read-only=TRUE;FMT=Delimited"""
+                cmd = cn.CreateCommand
                     cmd.CommandText = sql.ToString
                     cn.Open()
 
@@ -223,9 +225,9 @@ Public Class TSMiniTestFileLoader
                 Finally
                     ' Runs after both the driver read and the fallback, whether or not either
                     ' succeeded.
-                    cn.Close()   'データベースの接続を切る
-                    cmd.Dispose()
-                    cn.Dispose()
+                    cn?.Close()   'データベースの接続を切る
+                    cmd?.Dispose()
+                    cn?.Dispose()
                 End Try
 
                 '------------------------------------------------------------

@@ -130,7 +130,7 @@ Public Class TSTextDefinitionMiniTest
 
 
         '一般問題パスを取得
-        Dim strQuestionFile As String = TSCommon.get_QuestionFolderPath(isInstalled, _subjectId, _bookCd, _bookVersion, TestType.Id.DRT)
+        Dim strQuestionFile As String = TSCommon.QuestionFolderPath(isInstalled, _subjectId, _bookCd, _bookVersion, TestType.Id.DRT)
 
 
         Dim strPath As String = String.Empty

@@ -62,7 +62,7 @@ Public Class TSUseHistoryCtrl
 
         Dim questionPath As String
         ' The path uses the current purpose, so each purpose keeps its own hist.dat.
-        questionPath = TSCommon.get_QuestionFolderPath( _
+        questionPath = TSCommon.QuestionFolderPath( _
             True, _subjectId, _bookCd, _bookVersion, _conditionData.目的)
 
         Try
@@ -95,7 +95,7 @@ Public Class TSUseHistoryCtrl
         Dim _conditionData As TSConditionData = TSConditionData.GetInstance()
 
         Dim questionPath As String
-        questionPath = TSCommon.get_QuestionFolderPath( _
+        questionPath = TSCommon.QuestionFolderPath( _
             True, _subjectId, _bookCd, _bookVersion, _conditionData.目的)
 
         questionPath = System.IO.Path.Combine(questionPath, "hist.dat")

@@ -20,7 +20,7 @@ Public Class TSWizardRange
         Return _singleton
     End Function
 
-    Public Sub SetForm(ByVal frm As frmWizard)
+    Public Sub SetForm(ByVal frm As frmWizard) Implements IWizardState.SetForm
         _frm = frm
     End Sub
 

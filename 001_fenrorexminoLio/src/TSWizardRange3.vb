@@ -19,7 +19,7 @@ Public Class TSWizardRange3
         Return _singleton
     End Function
 
-    Public Sub SetForm(ByVal frm As frmWizard)
+    Public Sub SetForm(ByVal frm As frmWizard) Implements IWizardState.SetForm
         _frm = frm
     End Sub
 

@@ -23,7 +23,7 @@ Public Class TSWizardVolume
         Return "[Volume]"
     End Function
 
-    Public Sub SetForm(ByVal frm As frmWizard)
+    Public Sub SetForm(ByVal frm As frmWizard) Implements IWizardState.SetForm
         _frm = frm
     End Sub
 

@@ -76,7 +76,7 @@ Public Class TSZTestLoader
     End Function
 
     Private Function LoadData(ByVal dataFileName As String) As DataTable
-        Dim cn As New System.Data.OleDb.OleDbConnection
+        Dim cn As System.Data.OleDb.OleDbConnection = Nothing
         Dim cm As System.Data.OleDb.OleDbCommand
         Dim data As New DataTable
         Dim filename As String
@@ -94,7 +94,9 @@ Public Class TSZTestLoader
         sql.AppendLine(" SELECT * FROM ").Append(filename)
 
         Try
+            Try
             '接続文字列
+            cn = New System.Data.OleDb.OleDbConnection
             cn.ConnectionString = _
                 "Provider=Microsoft.Jet.OLEDB.4.0;" & _
                 "Data Source=" & _QuestionFolderPath & "\;" & _
@@ -104,7 +106,6 @@ Public Class TSZTestLoader
 
             ' Any failure while opening or filling falls back to ReadCSV, not only a missing
             ' provider. The Jet 4.0 provider is not available to 64-bit processes.
-            Try
                 cm.CommandText = sql.ToString()
 
                 cn.Open()
@@ -151,9 +152,9 @@ Public Class TSZTestLoader
             Finally
                 ' This also runs after the fallback, so the connection is released whichever path
                 ' filled the table.
-                cn.Close()
-                cm.Dispose()
-                cn.Dispose()
+                cn?.Close()
+                cm?.Dispose()
+                cn?.Dispose()
             End Try
         Catch ex As Exception
             Throw ex

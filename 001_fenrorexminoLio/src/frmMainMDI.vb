@@ -121,26 +121,26 @@ Public Class frmMainMDI
         ' folders of its own subjects.
         If AppConfig.IsInstalled = True Then
             If AppConfig.EditionId = TSConstants.Edition.Id.未介護 Then
-                Dim path_binary As String = TSCommon.SubjectFolderPath(TSCommon.TestType.binary, TSConstants.Subject.Id.未介護)
+                Dim path_binary As String = TSCommon.SubjectFolderPath(True, TSConstants.Subject.Id.未介護)
                 If System.IO.Directory.Exists(path_binary) = False Then
                     System.IO.Directory.CreateDirectory(path_binary)
                 End If
             ElseIf AppConfig.EditionId = TSConstants.Edition.Id.Web振り分け Then
-                Dim path_binary As String = TSCommon.SubjectFolderPath(TSCommon.TestType.binary, TSConstants.Subject.Id.少人数対面)
+                Dim path_binary As String = TSCommon.SubjectFolderPath(True, TSConstants.Subject.Id.少人数対面)
                 If System.IO.Directory.Exists(path_binary) = False Then
                     System.IO.Directory.CreateDirectory(path_binary)
                 End If
-                Dim path_essay As String = TSCommon.SubjectFolderPath(TSCommon.TestType.essay, TSConstants.Subject.Id.少人数小論文)
+                Dim path_essay As String = TSCommon.SubjectFolderPath(True, TSConstants.Subject.Id.少人数小論文)
                 If System.IO.Directory.Exists(path_essay) = False Then
                     System.IO.Directory.CreateDirectory(path_essay)
                 End If
             ElseIf AppConfig.EditionId = TSConstants.Edition.Id.小論文 Then
-                Dim path_binary As String = TSCommon.SubjectFolderPath(TSCommon.TestType.binary, TSConstants.Subject.Id.小論文)
+                Dim path_binary As String = TSCommon.SubjectFolderPath(True, TSConstants.Subject.Id.小論文)
                 If System.IO.Directory.Exists(path_binary) = False Then
                     System.IO.Directory.CreateDirectory(path_binary)
                 End If
             Else
-                Dim path_binary As String = TSCommon.SubjectFolderPath(TSCommon.TestType.binary, TSConstants.Subject.Id.未選択)
+                Dim path_binary As String = TSCommon.SubjectFolderPath(True, TSConstants.Subject.Id.未選択)
                 If System.IO.Directory.Exists(path_binary) = False Then
                     System.IO.Directory.CreateDirectory(path_binary)
                 End If

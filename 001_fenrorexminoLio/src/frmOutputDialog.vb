@@ -325,7 +325,7 @@ Public Class frmOutputDialog
                     End If
                     ' From here wordProcessorPath points at WordPad, which later opens each saved
                     ' file.
-                    wordProcessorPath = CStr(TSCommon.get_WordPadPath("WordPad.Document.1"))
+                    wordProcessorPath = CStr(TSCommon.WordPadPath("WordPad.Document.1"))
                     If File.Exists(wordProcessorPath) = False Then
                         MsgBoxErr("WordPadが存在しません。処理を中止します。")
                         Me.Close()
@@ -1416,9 +1416,9 @@ Public Class frmOutputDialog
         Dim ts As TSCommonSetting = TSCommonSetting.GetInstance
         Dim wordApplication As String
         If ts._obj_WordProcessor = zkTEClassLib.TSConstants.wordProcessorType.MicroSoft Then
-            wordApplication = CStr(TSCommon.get_WordApplicasionPath("Word.Application"))
+            wordApplication = CStr(TSCommon.WordApplicasionPath("Word.Application"))
         Else
-            wordApplication = CStr(TSCommon.get_WordApplicasionPath("JXW.Application"))
+            wordApplication = CStr(TSCommon.WordApplicasionPath("JXW.Application"))
         End If
         Return wordApplication
 

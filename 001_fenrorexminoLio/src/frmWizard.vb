@@ -4,7 +4,7 @@ Public Class frmWizard
     Implements IWizardContext
 
     Private _tsSysConf As TSSysCondition
-    Private _tsBookHist As TSBookHist
+    Private _tsBookHist As TSBookHist = TSBookHist.GetInstance
     Private _tsConditionData As TSConditionData
 
     ''' <summary>
@@ -1227,7 +1227,7 @@ Public Class frmWizard
     ''' that page is lost. The new step is then marked visited. Range2 and Range3 set no flag.
     ''' PageDisp is left to the caller.
     ''' </summary>
-    Public Sub ChageState(ByVal state As IWizardState)
+    Public Sub ChageState(ByVal state As IWizardState) Implements IWizardContext.ChageState
 
         Console.WriteLine("frmWizard:ChageState")
         Call Console.Write(_state)
@@ -1278,7 +1278,7 @@ Public Class frmWizard
     ''' Hides every page in pnlWizard before showing one. Tags are recomputed before NavBtnCtrl
     ''' applies them.
     ''' </summary>
-    Public Sub ChangeTabPage(ByVal newTabindex As TSConstants.wizardTabIndex)
+    Public Sub ChangeTabPage(ByVal newTabindex As TSConstants.wizardTabIndex) Implements IWizardContext.ChangeTabPage
         Console.WriteLine("frmWizard:ChangeTabPage")
         Call SuspendLayout()
         For Each Ctrl In pnlWizard.Controls
@@ -1323,14 +1323,14 @@ Public Class frmWizard
         _state.SaveCondition()
     End Sub
 
-    Public Sub SetExplanation(ByVal Title As String, ByVal Explanation As String)
+    Public Sub SetExplanation(ByVal Title As String, ByVal Explanation As String) Implements IWizardContext.SetExplanation
         Console.WriteLine("frmWizard:SetExplanation")
         ' The title is always shown inside 「」.
         Me.UctlExplanation1.Title = String.Format("「{0}」", Title)
         Me.UctlExplanation1.Explanation = Explanation
     End Sub
 
-    Public Sub SetFormCaption(ByVal caption As String)
+    Public Sub SetFormCaption(ByVal caption As String) Implements IWizardContext.SetFormCaption
         Console.WriteLine("frmWizard:SetFormCaption")
         Me.Text = caption
     End Sub
@@ -1339,7 +1339,7 @@ Public Class frmWizard
     ''' FlowLayoutPanel3 flows right to left, so child index 0 (Next) is rightmost. The order, from
     ''' right to left, is Next, Make, Open, Copy, Return.
     ''' </summary>
-    Public Sub SetWizBtnCtrl(ByVal btnVisible As IwizBtnVisble)
+    Public Sub SetWizBtnCtrl(ByVal btnVisible As IwizBtnVisble) Implements IWizardContext.SetWizBtnCtrl
         Console.WriteLine("frmWizard:SetWizBtnCtrl")
         With btnVisible
             Me.btnReturn.Visible = btnVisible.VisibleReturn
@@ -1360,12 +1360,12 @@ Public Class frmWizard
         End With
     End Sub
 
-    Public Sub SetExistingData()
+    Public Sub SetExistingData() Implements IWizardContext.SetExistingData
         Console.WriteLine("frmWizard:SetExistingData")
         _uctlRange2.SetData()
     End Sub
 
-    Public Sub SetSentenceData()
+    Public Sub SetSentenceData() Implements IWizardContext.SetSentenceData
         Console.WriteLine("frmWizard:SetSentenceData")
         _uctlRange3.SetData()
     End Sub
@@ -1431,7 +1431,7 @@ Public Class frmWizard
 
     '   IWizardGuestで定義されているメソッ
     '   実はこの順番で呼ばれる必要がある
-    Public Sub ReadMiniTestdata()
+    Public Sub ReadMiniTestdata() Implements IWizardContext.ReadMiniTestdata
         Console.WriteLine("frmWizard:ReadMiniTestdata")
         _isBookRead = False
         Dim tsMiniTestfile As TSMiniTestFiles = TSMiniTestFiles.GetInstance
@@ -1517,7 +1517,7 @@ Public Class frmWizard
     ''' _noSave stays True while the pages are rebuilt, so rangeTypeChanged does not save
     ''' half-initialised values. Each page runs InitForm before its conditions are loaded.
     ''' </summary>
-    Public Sub InitMiniTest()
+    Public Sub InitMiniTest() Implements IWizardContext.InitMiniTest
         If _isBookRead = False Then Exit Sub
         Console.WriteLine("frmWizard:InitMiniTest")
         _noSave = True
@@ -1537,7 +1537,7 @@ Public Class frmWizard
         _noSave = False
     End Sub
 
-    Public Sub NarrowDownMiniTestdata()
+    Public Sub NarrowDownMiniTestdata() Implements IWizardContext.NarrowDownMiniTestdata
         Console.WriteLine("frmWizard:NarrowDownMiniTestdata")
         ' With no range method set, DataSource and NarrowDownData keep their previous tables.
         If _tsConditionData.出題範囲指定方法 = TSConstants.conditionWay_range.none Then Exit Sub
@@ -1548,23 +1548,23 @@ Public Class frmWizard
         NarrowDownData = _uctlVolume.DataSource
     End Sub
 
-    Public Sub EasyPageInit()
+    Public Sub EasyPageInit() Implements IWizardContext.EasyPageInit
         Console.WriteLine("frmWizard:EasyPageInit")
         _uctlEasy.ShowCtrl()
     End Sub
 
-    Public Sub RangePageInit()
+    Public Sub RangePageInit() Implements IWizardContext.RangePageInit
         Console.WriteLine("frmWizard:RangePageInit")
         _uctlRange.LoadCondition()
     End Sub
 
-    Public Sub VolumePageInit()
+    Public Sub VolumePageInit() Implements IWizardContext.VolumePageInit
         Console.WriteLine("frmWizard:VolumePageInit")
         _uctlVolume.SetData()
         _uctlVolume.LoadCondition()
     End Sub
 
-    Public Sub OptionPageInit()
+    Public Sub OptionPageInit() Implements IWizardContext.OptionPageInit
         Console.WriteLine("frmWizard:OptionPageInit")
         _uctlOption.LoadConditions()
     End Sub

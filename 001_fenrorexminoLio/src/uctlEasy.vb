@@ -389,6 +389,22 @@ Public Class uctlEasy
         End If
     End Sub
     ''' <summary>
+    ''' 出題数セル編集中のキー入力（EditModeOnで追加）。編集中の値を含めた合計出題数を表示し直す。
+    ''' </summary>
+    Private Sub spdList_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs)
+        Dim totalcount As Integer = 0
+        With Me.spdList.ActiveSheet
+            For index As Integer = 0 To .RowCount - 1
+                If index = .ActiveRowIndex Then
+                    totalcount += NullToZero(CType(sender, Control).Text)
+                Else
+                    totalcount += NullToZero(.GetValue(index, 3))
+                End If
+            Next
+        End With
+        setTotalCount(totalcount)
+    End Sub
+    ''' <summary>
     ''' テスト作成数入力チェック用のイベント
     ''' </summary>
     ''' <param name="sender"></param>

@@ -131,11 +131,11 @@ Public Class uctlRange2
     Private Function getRtfExePath() As String
         Dim ts_data As TSCommonSetting = TSCommonSetting.GetInstance()
         Dim returnValue As String
-        ' Any setting other than WORD uses JutaroAplicasionPath.
+        ' Any setting other than WORD looks up Ichitaro (JXW.Application).
         If ts_data._obj_WordProcessor = TSConstants.wordProcessorType.WORD Then
-            returnValue = TSCommon.WordApplicasionPath
+            returnValue = TSCommon.WordApplicasionPath("Word.Application")
         Else
-            returnValue = TSCommon.JutaroAplicasionPath
+            returnValue = TSCommon.WordApplicasionPath("JXW.Application")
         End If
         Return returnValue
     End Function
@@ -256,7 +256,7 @@ Public Class uctlRange2
                                    "よろしいですか？", "Ｚ会テストエディター", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.No Then
                     Exit Sub
                 Else
-                    strRtfPath = TSCommon.WordPadPath
+                    strRtfPath = TSCommon.WordPadPath("WordPad.Document.1")
                 End If
                 ' The WordPad path is checked only on this fallback route.
                 If strRtfPath.Length.Equals(0) OrElse IO.File.Exists(strRtfPath) = False Then

@@ -59,7 +59,7 @@ Public Class uctlRangeFromTo
     ''' This is the default property, so ctl(2) reads or writes the start of row 2. Valid indexes
     ''' are 1 to 5, and any other index reads as an empty string.
     ''' </summary>
-    Default Public Property StartNum(ByVal index As Integer) As String
+    Default Public Property Item(ByVal index As Integer) As String
         Get
             Return getNum(index, "txtStart")
         End Get

@@ -491,6 +491,23 @@ Public Class uctlVolumeQuestionCount
 
     End Sub
 
+    ''' <summary>
+    ''' 出題数セル編集中のキー入力（EditModeOnで追加）。編集中の値を含めた合計出題数を表示し直す。
+    ''' </summary>
+    Private Sub spdList_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs)
+        Dim total As Integer = 0
+        With spdList.ActiveSheet
+            For ii As Integer = 0 To .RowCount - 1
+                If ii = .ActiveRowIndex Then
+                    total += NullToZero(CType(sender, Control).Text)
+                Else
+                    total += NullToZero(.GetValue(ii, column.count))
+                End If
+            Next
+        End With
+        setlblTotalCount(total)
+    End Sub
+
     Private Sub rbnIndex_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbnChapter.Click, rbnSection.Click, rbnParagraph.Click
         Const ClassName As String = "uctlVolumeQuestionCount:rbnIndex_Click:"
         Console.WriteLine(ClassName & Now.ToString)

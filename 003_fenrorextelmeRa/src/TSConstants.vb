@@ -83,6 +83,19 @@ Public Class TSConstants
     Enum runMode
         pc = 1
         cd = 0
+        ' インストール状態（TSSysCondition.インストール状況 には pc か cd だけが入る）
+        インストール状況 = pc
+        運用 = pc                 ' AppData 側の書籍一覧の行
+        未インストール = cd
+        準備 = cd                 ' StartupPath 側の書籍一覧の行
+        notInstall = cd
+        ' 以下は別の配布形態の値。この製品ではどれも設定されない
+        portable = 2
+        MSI = 3
+        release = 4
+        Dev = 5
+        SASIKAE_ON = 6
+        Standard = 7
     End Enum
 
     Class TSApplicationName
@@ -127,6 +140,22 @@ Public Class TSConstants
             jpnSoc = 2
             nt = 3
             nt3rd = 4
+            ' 別名（教科一覧・起動時の教科フォルダ作成で同じ版を指す名前）
+            英語 = english
+            中学 = english
+            小英 = english
+            Secondary = english
+            未介護 = english
+            国語社会 = jpnSoc
+            国語 = jpnSoc
+            高校 = jpnSoc
+            Elementary = jpnSoc
+            Web振り分け = jpnSoc
+            NT対応 = nt
+            特支中等部 = nt
+            elementaryEng = nt
+            小論文 = nt
+            NT3rd対応 = nt3rd
         End Enum
 
         ''' <summary>
@@ -161,6 +190,26 @@ Public Class TSConstants
             society = 3
             ntEng = 4
             nt3RD = 5
+            ' 別名
+            英語 = english
+            未介護 = english
+            国語 = japanese
+            KOKUGO = japanese
+            少人数対面 = japanese     ' 縦書きプレビューの教科
+            KokugoBungo = japanese
+            社会 = society
+            少人数小論文 = society
+            TeachigakaI = society
+            NT = ntEng
+            NT対応 = ntEng
+            英System = ntEng
+            小論文 = ntEng
+            TeachigakaII = ntEng
+            NT3rd対応 = nt3RD
+            未選択 = nt3RD
+            Math = nt3RD
+            ' この製品にない教科
+            選択式 = 6
         End Enum
 
         ''' <summary>
@@ -207,6 +256,13 @@ Public Class TSConstants
         Public Const mondaiDataRTF As String = "問題"
     End Class
 
+    Class FolderName
+        ''' <summary>
+        ''' 問題フォルダ直下の、既成データ・本文データ・長文穴埋めの文書を置くフォルダ。
+        ''' </summary>
+        Public Const Mondai As String = DataName.mondaiDataRTF
+    End Class
+
     Class TestType
 
         Enum Id
@@ -218,6 +274,109 @@ Public Class TSConstants
             longSentenceNormal = 6
             listeningEasy = 7
             listeningNormal = 8
+
+            '-----------------------------------------------------------------
+            ' 別名：各画面・処理が目的を判定するときの名前
+            '-----------------------------------------------------------------
+            ' ミニテスト らくらく作成
+            ミニテスト_らくらく作成 = miniTestEasy
+            MiniTestDRT = miniTestEasy
+            easyTest = miniTestEasy
+            聴解_ミニテスト = miniTestEasy
+            記述問題１ = miniTestEasy
+            KantanRTS = miniTestEasy
+            簡単な問題 = miniTestEasy
+            study = miniTestEasy
+            EigoEitan = miniTestEasy
+            ' 問題フォルダ指定用（QuestionFolderPath は purposeType で決まる）
+            M = miniTestEasy
+            MINI = miniTestEasy
+            MiniTest = miniTestEasy
+            テスト = miniTestEasy
+
+            ' ミニテスト こだわり作成
+            ミニテスト_こだわり作成 = miniTestNomal
+            DRT = miniTestNomal
+            freeTest = miniTestNomal
+            単語_ミニテスト = miniTestNomal
+            記述問題２ = miniTestNomal
+            理解度テスト = miniTestNomal
+            diagnosis = miniTestNomal
+            MondaiInsatsu = miniTestNomal
+            EnglishWordEsper = miniTestNomal
+
+            ' 既成データ／本文データ（uctlRange2）
+            existingTest = existing
+            Kisei = existing
+            sentenceTest = sentence
+            Honbun = sentence
+
+            ' 長文テスト らくらく作成
+            長文テスト_らくらく作成 = longSentenceEasy
+            MiniLongMondai = longSentenceEasy
+            longSentenceEasyTest = longSentenceEasy
+            記述_確認テスト_２問１セット = longSentenceEasy
+            長文テスト１ = longSentenceEasy
+            簡単モード = longSentenceEasy
+            regular = longSentenceEasy
+            LongSentenceFillingEitango = longSentenceEasy
+            LongSentence = longSentenceEasy
+            LongSentenceFillingAnswer = longSentenceEasy
+            長文穴埋め = longSentenceEasy
+            POST = longSentenceEasy
+            ORIGINAL_TEST = longSentenceEasy
+            TaitoTest = longSentenceEasy
+            トレーニング = longSentenceEasy
+
+            ' 長文テスト こだわり作成
+            長文テスト_こだわり作成 = longSentenceNormal
+            LongMondai = longSentenceNormal
+            longSentenceFreeTest = longSentenceNormal
+            自由英作_確認テスト = longSentenceNormal
+            長文テスト２ = longSentenceNormal
+            fundamental = longSentenceNormal
+            LongSentenceFillingEsper = longSentenceNormal
+            LongSentenceFilling = longSentenceNormal
+            CombinationLongSentence = longSentenceNormal
+            戦国大名 = longSentenceNormal
+            発問 = longSentenceNormal
+            ADDITIONAL = longSentenceNormal
+            BRANCH_TEST = longSentenceNormal
+            ShukanTest_RenshuTest = longSentenceNormal
+            誤答選択肢避けテスト = longSentenceNormal
+
+            ' リスニングテスト らくらく作成
+            リスニングテスト_らくらく作成 = listeningEasy
+            MiniListeningDRT = listeningEasy
+            listeningEasyTest = listeningEasy
+            聴解_確認テスト = listeningEasy
+            聞き取りテスト１ = listeningEasy
+            MarukakiRTS = listeningEasy
+            strength = listeningEasy
+            BothEsperEitango = listeningEasy
+            S = listeningEasy
+            ReadAloud = listeningEasy
+
+            ' リスニングテスト こだわり作成
+            リスニングテスト_こだわり作成 = listeningNormal
+            ListeningDRT = listeningNormal
+            listeningFreeTest = listeningNormal
+            リスニング_確認テスト = listeningNormal
+            聞き取りテスト２ = listeningNormal
+            アンケート = listeningNormal
+            ShinchokuCheck = listeningNormal
+            entryExamination = listeningNormal
+            DS = listeningNormal
+            ObjectListening = listeningNormal
+            応援苦手分野復習たし算アルファテスト = listeningNormal
+
+            '-----------------------------------------------------------------
+            ' 既存の目的にあたらない値
+            '-----------------------------------------------------------------
+            未定義 = 0                ' 目的・作成方法が未選択
+            保存済みテスト = 9        ' 目的を選ばずに保存済みテストを開く
+            補助ツール = 10
+            下見 = 11
         End Enum
 
         ''' <summary>
@@ -287,6 +446,14 @@ Public Class TSConstants
                 B4 = 2
                 A4 = 3
                 B42 = 4
+                ' 別名
+                Ｂ５ = B5
+                Ｂ4 = B4
+                Ａ４ = A4
+                Ｂ4二段 = B42
+                B4_double = B42
+                A3横二つ折り = B42     ' 二段組みの用紙
+                T然社A3 = B42          ' 二段組みの用紙
             End Enum
 
             ''' <summary>
@@ -334,6 +501,15 @@ Public Class TSConstants
                 small = 0
                 midium = 1
                 big = 2
+                ' 別名
+                小さい = small
+                小 = small
+                最小 = small
+                標準 = midium
+                中 = midium
+                NORMAL = midium
+                大きい = big
+                大 = big
             End Enum
 
             Enum Point
@@ -350,6 +526,14 @@ Public Class TSConstants
                 narrow = 0
                 midium = 1
                 loose = 2
+                ' 別名
+                狭い = narrow
+                最小 = narrow
+                SMALL = narrow
+                標準 = midium
+                NORMAL = midium
+                広い = loose
+                BIG = loose
             End Enum
 
             ''' <summary>
@@ -374,6 +558,17 @@ Public Class TSConstants
                 narrow = 0
                 midium = 1
                 loose = 2
+                ' 別名
+                狭い = narrow
+                小 = narrow
+                最小 = narrow
+                SMALL = narrow
+                標準 = midium
+                中 = midium
+                NORMAL = midium
+                広い = loose
+                大 = loose
+                BIG = loose
             End Enum
 
             ''' <summary>
@@ -398,6 +593,9 @@ Public Class TSConstants
             Enum Id
                 Hrizonal = 1
                 Vertical = 2
+                ' 別名
+                横 = Hrizonal
+                縦 = Vertical
             End Enum
 
         End Class
@@ -504,6 +702,11 @@ Public Class TSConstants
         msWord = 1
         ichitaro = 2
 
+        ' 別名
+        WORD = msWord
+        MicroSoft = msWord
+        JXW = ichitaro
+        Ititaroh = ichitaro
     End Enum
 
     Public Enum createMode
@@ -529,6 +732,10 @@ Public Class TSConstants
     Public Enum 方向
         タテ = 0
         ヨコ = 1
+        ' 別名
+        縦書き = タテ
+        ' 横書きエディタ（uctlEditor）が縦向きの用紙に渡す値。文字は横書きで描く
+        縦 = ヨコ
     End Enum
 
     Public Enum 出題数指定方法
@@ -589,6 +796,15 @@ Public Class TSConstants
         preview = 2
         addBook = 3
         open = 4
+        ' 別名（frmWizard が返す名前／frmMainMDI が判定する名前）
+        back = none
+        キャンセル = none
+        make = preview
+        プレビュー表示 = preview
+        BookAdd = addBook
+        テストエディターの再起動 = addBook
+        PrevTest = open
+        ファイルオープン = open
     End Enum
 
     ''' <summary>
@@ -602,6 +818,12 @@ Public Class TSConstants
         range2 = 4
         range3 = 5
         easy = 6
+        ' 別名
+        目的選択タブ = book
+        [Option] = opt
+        問題数指定タブ = volume   ' こだわり作成の出題数ページ
+        問題作成タブ = easy       ' らくらく作成ページ
+        misell = easy
     End Enum
 
     Enum wizardStep
@@ -614,6 +836,12 @@ Public Class TSConstants
         volume = 6
         opt = 7
         edit = 8
+        ' 別名（こだわり作成の手順番号）
+        step1 = book
+        step2 = range
+        step3 = volume
+        step4 = opt
+        step5 = edit
     End Enum
 
     Enum settingFileType
@@ -624,22 +852,44 @@ Public Class TSConstants
         setting_user
         pageSetting_original
         pageSetting_user
+        ' 別名
+        システム設定 = setting_original
+        original = setting_original
+        ログイン情報 = setting_user
+        user = setting_user
+        ページ設定 = pageSetting_original
+        Layout初期値 = pageSetting_original
+        プリンタ設定 = pageSetting_user
+        Layout保存用 = pageSetting_user
     End Enum
 
     Enum SettingFilePathType
         Load = 1
         Save = 2
+        ' 別名（どちらも利用者用の pageSetting.xml を指す）
+        印刷設定 = Load
+        通常処理_UserPath = Load
+        ユーザ = Load
+        設定_UserPath = Save
     End Enum
 
     Enum CommonSettingFilePathType
         Load = 1
         Save = 2
         Clear = 3
+        ' 別名（Load・Save は利用者用、Clear は初期値の setting.xml）
+        利用者設定 = Load
+        user = Load
+        userTemp = Save
+        originalTemp = Clear
     End Enum
 
     Enum wizardBtnIndex
         IMG_ON = 0
         IMG_OVER = 1
+        ' 別名（通常時の画像）
+        off = IMG_ON
+        btnRange = IMG_ON
     End Enum
 
     Enum naviBtnIndex
@@ -648,6 +898,10 @@ Public Class TSConstants
         IMG_ON = 1 ' tool_down.png
         IMG_OVER = 2 ' tool_in.png
         IMG_ACTIVE = 3
+        ' 別名
+        off = IMG_OFF
+        [on] = IMG_ON
+        Selected = IMG_ACTIVE
     End Enum
 
     Enum conditionMode_range
@@ -670,11 +924,53 @@ Public Class TSConstants
         wordIndex = 8
         subtitleIndex = 9
         tree = 10
+        ' 別名
+        none = notselect
+        NoSelect = notselect
+        Range = notselect
+        ByIndex = index
+        目次指定 = index
+        CONDWAY_INDEX = index
+        SelectRange = index       ' らくらく作成は目次で範囲を選ぶ
+        ByRange1 = range1
+        範囲1指定 = range1
+        CONDWAY_PAGE1 = range1
+        ByRange2 = range2
+        範囲2指定 = range2
+        CONDWAY_PAGE2 = range2
+        ByRange3 = range3
+        範囲3指定 = range3
+        CONDWAY_PAGE3 = range3
+        ByRange4 = range4
+        範囲4指定 = range4
+        CONDWAY_PAGE4 = range4
+        ByRange5 = range5
+        範囲5指定 = range5
+        CONDWAY_PAGE5 = range5
+        ByPage = pageRange
+        ページ指定 = pageRange
+        CONDWAY_PAGE = pageRange
+        WordNoRange = wordIndex
+        ByWordNumber = wordIndex
+        単語番号指定 = wordIndex
+        CONDWAY_WORD = wordIndex
+        WordNoRange2 = subtitleIndex
+        ByDrillNumber = subtitleIndex
+        単語番号２指定 = subtitleIndex
+        CONDWAY_WORD2 = subtitleIndex
+        ByTree = tree
+        ツリー指定 = tree
+        CONDWAY_TREE = tree
     End Enum
 
     Enum conditionVolumeMode
         all = 1
         part = 2
+        ' 別名（part は表示条件を一覧の列に出すので、絞込み画面では隠す）
+        編集 = all
+        TestVolume = all
+        参照 = part
+        NARROWS = part
     End Enum
 
     Enum conditionWay_volume
@@ -683,6 +979,35 @@ Public Class TSConstants
         qtype = 2
         index = 3
         easy = 4
+        ' 別名（こだわり作成・らくらく作成で同じ値を使う）
+        None = notselect
+        NoSelect = notselect
+        NULL = notselect
+        Total = notselect
+        page = notselect
+        WAY_VOLUME_TOTALCOUNT = totalNum
+        SelectAll = totalNum
+        All = totalNum
+        setAll = totalNum
+        numbered = totalNum
+        CONDWAY_NUM = totalNum
+        WAY_VOLUME_QUESTIONCOUNT = qtype
+        SelectSpread = qtype
+        MANY = qtype
+        同じ比率 = qtype
+        setPerAll = qtype
+        timer = qtype
+        FiveOver = qtype
+        CONDWAY_RANGE = qtype
+        WAY_VOLUME_INDEXQUESTIONCOUNT = index
+        SelectDetail = index
+        原則一定数指定 = index
+        setPerNeed = index
+        indivisual = index
+        FiveUnder = index
+        CONDWAY_TREE = index
+        ' 画面からは設定されない試験用の方式
+        問題数指定 = 5
     End Enum
 
     Enum conditionVolumeJyoken
@@ -751,11 +1076,16 @@ Public Class TSConstants
     Enum ProblemAnswer
         OnlyAnswer = 0
         ProbleAndmAnswer = 1
+        ' 別名
+        答案のみ = OnlyAnswer
+        Answer = ProbleAndmAnswer   ' 問題文と解答を表示する
     End Enum
 
     Enum AnswerColor
         red = 0
         black = 1
+        ' 別名
+        赤 = red
     End Enum
 
 

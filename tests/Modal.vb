@@ -39,7 +39,8 @@ Friend Class Modal
             If i >= 0 Then
                 Dim act As Action(Of Form) = _actions(i).Value
                 _actions.RemoveAt(i)
-                act(f)
+                ' Run after this tick returns: a window the action opens is then answered too.
+                f.BeginInvoke(New Action(Sub() act(f)))
                 Return
             End If
         Next

@@ -278,7 +278,7 @@ Public Class HorizonalImage
 		Do While True
 
 			' Each match counts two breaks, and the search resumes after the pair.
-			FoundPos = rImage.Find(vbCr & vbCr, PointOfFind, RichTextBoxFinds.MatchCase)
+			FoundPos = rImage.Text.IndexOf(vbLf & vbLf, PointOfFind)
 
 			If FoundPos = -1 Then
 				Exit Do
@@ -412,6 +412,13 @@ Public Class HorizonalImage
 
 			Dim ppev As New PrintPageEventArgs(g, marginBounds, pageBounds, Nothing)
 			Print(ctl.Handle, 0, ctl.Text.Length, ppev)
+			' Mono の SendMessage(EM_FORMATRANGE) は何も描かないので、先頭からコントロール自身に描かせる
+			If Type.GetType("Mono.Runtime") IsNot Nothing Then
+				ctl.BorderStyle = BorderStyle.None
+				ctl.SetBounds(0, 0, img.Width, img.Height)
+				ctl.Select(0, 0)
+				ctl.DrawToBitmap(img, New Rectangle(0, 0, img.Width, img.Height))
+			End If
 
 		Finally
 			If g IsNot Nothing Then

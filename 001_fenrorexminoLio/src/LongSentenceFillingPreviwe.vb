@@ -96,6 +96,14 @@ Public Class LongSentenceFillingPreviwe
     End Function
 
     ''' <summary>
+    ''' Mono の .Rtf / .SelectedRtf は非ASCII文字を無効な \'＋16進4桁で書き、読み戻すと化けるので \uN? に直す。
+    ''' </summary>
+    Private Shared Function MonoRtf(ByVal rtf As String) As String
+        If Type.GetType("Mono.Runtime") Is Nothing Then Return rtf
+        Return System.Text.RegularExpressions.Regex.Replace(rtf, "\\'([0-9A-F]{4})", Function(m) "{\uc1\u" & Convert.ToInt16(m.Groups(1).Value, 16) & "?}")
+    End Function
+
+    ''' <summary>
     ''' Collects the comma-separated attribute values of every checked condition; an empty result
     ''' means no word filtering in getRandamBlanks.
     ''' </summary>
@@ -124,7 +132,7 @@ Public Class LongSentenceFillingPreviwe
     End Function
 
     ''' <summary>
-    ''' The template holds row blocks separated by blank lines (vbCr &amp; vbCr); pRow picks the
+    ''' The template holds row blocks separated by blank lines (vbLf &amp; vbLf in Text); pRow picks the
     ''' block, counted from 1, and it is appended pCopyingNumber times into pDelegateRTF, or a new
     ''' box when none is given.
     ''' </summary>
@@ -144,7 +152,7 @@ Public Class LongSentenceFillingPreviwe
         tmpPosition = 0
         nexposition = 0
         For index As Integer = 1 To pRow - 1
-            tmpPosition = pTmpRText.Find(vbCr & vbCr, nexposition, RichTextBoxFinds.MatchCase)
+            tmpPosition = pTmpRText.Text.IndexOf(vbLf & vbLf, nexposition)
             If (tmpPosition = -1) Then
                 Exit For
             End If
@@ -155,7 +163,7 @@ Public Class LongSentenceFillingPreviwe
 
         ChkPosition = 0
         findex = StartPosition
-        ChkPosition = pTmpRText.Find(vbCr & vbCr, findex, RichTextBoxFinds.MatchCase)
+        ChkPosition = pTmpRText.Text.IndexOf(vbLf & vbLf, findex)
         ' If no separator follows the block, length stays 0 and an empty selection is copied.
         If (ChkPosition > 0) Then length = ChkPosition - StartPosition
 
@@ -165,7 +173,7 @@ Public Class LongSentenceFillingPreviwe
 
         For i = 0 To pCopyingNumber - 1
             destRText.SelectionStart = destRText.TextLength
-            destRText.SelectedRtf = pTmpRText.SelectedRtf
+            destRText.SelectedRtf = MonoRtf(pTmpRText.SelectedRtf)
         Next
         Return destRText.Rtf
     End Function
@@ -453,7 +461,7 @@ Public Class LongSentenceFillingPreviwe
             srchIndex = srchIndex + 1
         Loop
 
-        Return tmpRTextBox.Rtf
+        Return MonoRtf(tmpRTextBox.Rtf)
 
     End Function
 
@@ -480,7 +488,7 @@ Public Class LongSentenceFillingPreviwe
             srchIndex = srchIndex + 1
         Loop
 
-        Return answerRTextBox.Rtf
+        Return MonoRtf(answerRTextBox.Rtf)
     End Function
 
     ''' <summary>
@@ -512,7 +520,7 @@ Public Class LongSentenceFillingPreviwe
             card = card + 1
             srchIndex = srchIndex + 1
         Loop
-        Return answerRTextBox.Rtf
+        Return MonoRtf(answerRTextBox.Rtf)
     End Function
 
 

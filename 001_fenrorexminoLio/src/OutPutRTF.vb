@@ -91,6 +91,11 @@ Public Class OutPutRTF
                 _行の高さ = dblLine * _行間
             End With
             str_org = リッチテキスボックスクラス.Rtf
+            ' Mono の .Rtf は RichEdit と違い、非ASCII文字を無効な \'＋UTF-16値の16進で（→ {\uc1\uN?}）、改行をLF、改ページを生のFFで書き、\viewkind を書かないので、以下が前提とする形に直す
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then
+                str_org = System.Text.RegularExpressions.Regex.Replace(str_org, "\\'([0-9A-F]{4})", Function(m) "{\uc1\u" & Convert.ToInt16(m.Groups(1).Value, 16) & "?}")
+                str_org = str_org.Replace(vbLf & "{\colortbl", vbCrLf & "{\colortbl").Replace("{\*\generator Mono RichTextBox;}", "\viewkind4").Replace(vbFormFeed, "\page ")
+            End If
 
             'RTF情報---
             str_rtfInfo = CreateRTFInfo(str_org)

@@ -1,7 +1,8 @@
 Imports fenrorex.telmeRa
 
 ''' <summary>
-''' ヘルプ。プログラムと共に配布する help フォルダの「コンテンツID.html」を既定のアプリケーションで開く。
+''' ヘルプ。プログラムと共に配布する help フォルダの「コンテンツID.txt」をヘルプウィンドウに表示する。
+''' 1行目がウィンドウのタイトルになる。
 ''' </summary>
 Public Class TsHelp
 
@@ -13,9 +14,13 @@ Public Class TsHelp
     ''' </summary>
     ''' <param name="contentsId">コンテンツID（例：02040101）</param>
     Public Shared Sub OpenHelpWindow(ByVal contentsId As String)
-        Dim helpPath As String = System.IO.Path.Combine(TSCommon.ApplicationFolderPath, cst_HelpFolder, contentsId & ".html")
+        Dim helpPath As String = System.IO.Path.Combine(TSCommon.ApplicationFolderPath, cst_HelpFolder, contentsId & ".txt")
         Try
-            System.Diagnostics.Process.Start(helpPath)
+            Dim lines() As String = System.IO.File.ReadAllLines(helpPath)
+            Dim frm As New Form With {.Text = lines(0), .Size = New Size(560, 420), .StartPosition = FormStartPosition.CenterScreen}
+            frm.Controls.Add(New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Vertical, _
+                                               .Dock = DockStyle.Fill, .Text = String.Join(vbCrLf, lines)})
+            frm.Show()
         Catch ex As Exception
             MsgBoxErr("ヘルプを表示できませんでした。" & vbCrLf & helpPath)
         End Try

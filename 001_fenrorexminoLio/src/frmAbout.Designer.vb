@@ -67,7 +67,7 @@ Partial Class frmAbout
         Me.LabelVersion.AutoSize = True
         Me.LabelVersion.Location = New System.Drawing.Point(180, 39)
         Me.LabelVersion.Margin = New System.Windows.Forms.Padding(7, 0, 3, 0)
-        Me.LabelVersion.MaximumSize = New System.Drawing.Size(0, 17)
+        Me.LabelVersion.MaximumSize = New System.Drawing.Size(0, 0)
         Me.LabelVersion.Name = "LabelVersion"
         Me.LabelVersion.Size = New System.Drawing.Size(57, 13)
         Me.LabelVersion.TabIndex = 3
@@ -79,7 +79,7 @@ Partial Class frmAbout
         Me.LabelCopyright.AutoSize = True
         Me.LabelCopyright.Location = New System.Drawing.Point(180, 63)
         Me.LabelCopyright.Margin = New System.Windows.Forms.Padding(7, 0, 3, 0)
-        Me.LabelCopyright.MaximumSize = New System.Drawing.Size(0, 17)
+        Me.LabelCopyright.MaximumSize = New System.Drawing.Size(0, 0)
         Me.LabelCopyright.Name = "LabelCopyright"
         Me.LabelCopyright.Size = New System.Drawing.Size(46, 13)
         Me.LabelCopyright.TabIndex = 4

@@ -49,7 +49,7 @@ Public Class frmAudioFileConditionSettingDialog
     Private Sub frmAudioFileConditionSettingDialog_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         If My.Settings.audio_isRpeat = True Then
-            Me.rbnSingle.Checked = False
+            Me.rbnRepeat.Checked = True
         Else
             Me.rbnSingle.Checked = True
         End If
@@ -72,8 +72,6 @@ Public Class frmAudioFileConditionSettingDialog
         Dim pause_sec As Integer
         Dim pause_buffer_sec As Integer
 
-        ' Loading with the repeat setting only unchecks rbnSingle and never checks rbnRepeat, so
-        ' neither button may be checked here.
         If Not Me.rbnSingle.Checked AndAlso Not Me.rbnRepeat.Checked Then
             MsgBox.MsgBoxErr("「" & lblPlayTimes.Text & "」を指定してください")
             Return

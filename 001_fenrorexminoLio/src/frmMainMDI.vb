@@ -1165,9 +1165,8 @@ Public Class frmMainMDI
     ''' プレビューが破棄された場合の処理
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub Editor_Disposed() Handles _editor.Disposed
+    Private Sub Editor_Disposed() Handles _editor.Disposed, _editorVirtical.Disposed
 
-        ' Only the horizontal editor resets the menus on disposal.
         ChangeMenuEnabled(Status.none)
     End Sub
 #End Region
@@ -1377,10 +1376,9 @@ Public Class frmMainMDI
     End Sub
 
     ''' <summary>
-    ''' Keeps the marks in step when the editor switches tabs. Only the horizontal editor raises
-    ''' this.
+    ''' Keeps the marks in step when the editor switches tabs.
     ''' </summary>
-    Private Sub SetZoomRatioSelect(ByVal zoomRatio As Single) Handles _editor.SelectedTabChanged
+    Private Sub SetZoomRatioSelect(ByVal zoomRatio As Single) Handles _editor.SelectedTabChanged, _editorVirtical.SelectedTabChanged
         ChangeZoomCheckBox(zoomRatio)
     End Sub
 

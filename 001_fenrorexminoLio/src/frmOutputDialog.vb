@@ -583,6 +583,8 @@ Public Class frmOutputDialog
         End Try
         ' This is set even after an error was caught above; only the early exits leave it False.
         _ret = True
+        ' Mono re-enables the other windows only when a modal form is closed, not when it is only disposed
+        Me.Close()
         Me.Dispose()
     End Sub
 

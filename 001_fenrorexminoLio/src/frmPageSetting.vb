@@ -693,13 +693,13 @@ Public Class frmPageSetting
                                ByVal paperSize As TSConstants.Layout.PaperSize.Id)
 
         '余白 上
-        Me.cmb_UnfilledSp_Top.SelectedValue = marginTop
+        Me.cmb_UnfilledSp_Top.SelectedValue = CInt(marginTop)
         '余白 下
-        Me.cmb_UnfilledSp_bottom.SelectedValue = marginBottom
+        Me.cmb_UnfilledSp_bottom.SelectedValue = CInt(marginBottom)
         '余白 左
-        Me.cmb_UnfilledSp_Left.SelectedValue = marginLeft
+        Me.cmb_UnfilledSp_Left.SelectedValue = CInt(marginLeft)
         '余白 右
-        Me.cmb_UnfilledSp_Right.SelectedValue = marginRight
+        Me.cmb_UnfilledSp_Right.SelectedValue = CInt(marginRight)
 
         'フォントサイズ
         rdo_Font_Big.Checked = False

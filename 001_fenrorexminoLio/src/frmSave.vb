@@ -159,7 +159,7 @@ Public Class frmSave
         miniTestFiles.LoadFiles(CInt(subjectNumber), _
                                 bookCD, _
                                 bookVersion, _
-                                CUInt(conditionData.書籍インストール先))
+                                CBool(conditionData.書籍インストール先))
 
         _return = True
         Me.Close()
@@ -378,7 +378,7 @@ Public Class frmSave
             cmbSubject.Items.Add("英語")
             cmbSubject.SelectedItem = "英語"
             cmbSubject.Enabled = False
-        ElseIf _edition = TSConstants.Edition.Id.中学 Then
+        ElseIf _edition = TSConstants.Edition.Id.国語 Then
             cmbSubject.Items.Add("国語")
             cmbSubject.Items.Add("社会")
             If _subjectId = TSConstants.Subject.Id.国語 Then
@@ -386,7 +386,7 @@ Public Class frmSave
             Else
                 cmbSubject.SelectedItem = "社会"
             End If
-            ' For the 中学 edition the subject can be changed only in open mode. Saving always uses
+            ' For the 国語 edition the subject can be changed only in open mode. Saving always uses
             ' the current subject.
             If _dialogMode = dialogMode.save Then
                 cmbSubject.Enabled = False

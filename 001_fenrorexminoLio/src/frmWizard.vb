@@ -225,15 +225,17 @@ Public Class frmWizard
                     ChageState(TSWizardOption.GetInstance)
                 End If
             ' Range2 and Range3 jump without DirectJumpStepFlow, so the other steps keep the flags
-            ' set by New.
+            ' set by New. Nothing above fills their document list, so the page is displayed here.
             Case TSConstants.wizardTabIndex.Range2
                 If Not _state.ToString.Equals(TSWizardRange2.GetInstance.ToString) Then
                     ChageState(TSWizardRange2.GetInstance)
                 End If
+                PageDisp()
             Case TSConstants.wizardTabIndex.Range3
                 If Not _state.ToString.Equals(TSWizardRange3.GetInstance.ToString) Then
                     ChageState(TSWizardRange3.GetInstance)
                 End If
+                PageDisp()
 
             Case TSConstants.wizardTabIndex.Easy
                 If Not _state.ToString.Equals(TSWizardEasy.GetInstance.ToString) Then

@@ -245,8 +245,8 @@ Public Partial Class uctlBook
 
         Console.WriteLine("uctlBook:uctlBook_Load")
 
-        ' The control starts hidden; the host is expected to show it once loaded.
-        Me.Visible = False
+        ' Load runs inside ChangeTabPage's Visible = True; hiding here would keep the page hidden
+        ' under Mono, so initUCtrl's Visible = False is what starts it hidden.
 
         '書籍リスト
         spdList.SetCursor(FarPoint.Win.Spread.CursorType.Normal, Cursors.Default)
@@ -395,8 +395,9 @@ Public Partial Class uctlBook
 
         theRadioButton = CType(sender, RadioButton)
         ' A purpose disabled for the current book must not stay checked, or SelectedObject would
-        ' still report it.
-        If theRadioButton.Enabled = False AndAlso theRadioButton.Checked = True Then
+        ' still report it. (Mono disables the whole wizard while a modal dialog is open; that is not
+        ' the radio's own state, so a disabled parent leaves the check alone.)
+        If theRadioButton.Enabled = False AndAlso theRadioButton.Parent.Enabled AndAlso theRadioButton.Checked = True Then
             theRadioButton.Checked = False
         End If
     End Sub

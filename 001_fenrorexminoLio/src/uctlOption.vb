@@ -50,8 +50,8 @@ Public Class uctlOption
 
 #Region "フォームイベント"
   Private Sub uctlOption_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-    ' The control is hidden as soon as it loads; the owning form has to set Visible to show it.
-    Me.Visible = False
+    ' Load runs inside the owner's Visible = True; hiding here would keep the page hidden under
+    ' Mono, so frmWizard.initUCtrl's Visible = False is what starts it hidden.
   End Sub
 
   Private Sub txtNum_ValueChanged(sender As Object, e As EventArgs) Handles txtNum.ValueChanged

@@ -242,12 +242,9 @@ Public Class uctlRange
         ' InitForm fetches _tsConditionData again, so it also works when called before Load.
         _tsSysConf = TSSysCondition.GetInstance()
         _tsConditionData = TSConditionData.GetInstance()
-        ' The control hides itself here, and it stays hidden until its owner sets Visible.
+        ' Load runs inside the owner's Visible = True; hiding here would keep the page hidden under
+        ' Mono, so frmWizard.initUCtrl's Visible = False is what starts it hidden.
         _isInitializeing = False
-
-        '就けないと下のコントロールも表示されんので
-        '非表示にしとく
-        Me.Visible = False
 
 
     End Sub

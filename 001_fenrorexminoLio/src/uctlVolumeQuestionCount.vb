@@ -858,9 +858,9 @@ Public Class uctlVolumeQuestionCount
 
         With spdList.ActiveSheet
             keisikiBangou = CStr(.GetValue(rowIndex, column.typeNo))
-            chapterBangou = CStr(.GetValue(rowIndex, column.chapter))
-            sectionBangou = CStr(.GetValue(rowIndex, column.section))
-            paragraphBangou = CStr(.GetValue(rowIndex, column.paragraph))
+            chapterBangou = ToStringEx(.GetValue(rowIndex, column.chapter))
+            sectionBangou = ToStringEx(.GetValue(rowIndex, column.section))
+            paragraphBangou = ToStringEx(.GetValue(rowIndex, column.paragraph))
 
             If 0 < _uctlDetail1.ConditionNo AndAlso _uctlDetail1.ConditionNo <= 9 Then
                 selectValue1 = CStr(.GetValue(rowIndex, 12 + _uctlDetail1.ConditionNo))

@@ -159,6 +159,10 @@ Public Class LongSentenceTests
             Assert.Equal(f.answerFrame, opened.OutputLongSentenceFillingFramesData.answerFrame)
             Assert.Equal(f.correctAnswerFrame, opened.OutputLongSentenceFillingFramesData.correctAnswerFrame)
             Assert.Empty(m.Messages)
+
+            ' 削除 takes the test's files with it
+            io.Delete(row)
+            Assert.Empty(System.IO.Directory.GetFiles(TSCommon.ApplicationDataFolderPath, "*_save*.xml", System.IO.SearchOption.AllDirectories))
         End Using
     End Sub
 

@@ -739,6 +739,10 @@ Public Class TSSaveOpenMiniTest
             If File.Exists(filePath) Then
                 File.Delete(filePath)
             End If
+            filePath = CreateFilePath(FileType.longSentence, subjectId, bookCd, bookVer, timeStamp)
+            If File.Exists(filePath) Then
+                File.Delete(filePath)
+            End If
         Catch ex As Exception
             '処理なし
         End Try

@@ -96,14 +96,6 @@ Public Class LongSentenceFillingPreviwe
     End Function
 
     ''' <summary>
-    ''' Mono の .Rtf / .SelectedRtf は非ASCII文字を無効な \'＋16進4桁で書き、読み戻すと化けるので \uN? に直す。
-    ''' </summary>
-    Private Shared Function MonoRtf(ByVal rtf As String) As String
-        If Type.GetType("Mono.Runtime") Is Nothing Then Return rtf
-        Return System.Text.RegularExpressions.Regex.Replace(rtf, "\\'([0-9A-F]{4})", Function(m) "{\uc1\u" & Convert.ToInt16(m.Groups(1).Value, 16) & "?}")
-    End Function
-
-    ''' <summary>
     ''' Collects the comma-separated attribute values of every checked condition; an empty result
     ''' means no word filtering in getRandamBlanks.
     ''' </summary>
@@ -173,7 +165,7 @@ Public Class LongSentenceFillingPreviwe
 
         For i = 0 To pCopyingNumber - 1
             destRText.SelectionStart = destRText.TextLength
-            destRText.SelectedRtf = MonoRtf(pTmpRText.SelectedRtf)
+            destRText.SelectedRtf = OutPutRTF.MonoRtf(pTmpRText.SelectedRtf)
         Next
         Return destRText.Rtf
     End Function
@@ -461,7 +453,7 @@ Public Class LongSentenceFillingPreviwe
             srchIndex = srchIndex + 1
         Loop
 
-        Return MonoRtf(tmpRTextBox.Rtf)
+        Return OutPutRTF.MonoRtf(tmpRTextBox.Rtf)
 
     End Function
 
@@ -488,7 +480,7 @@ Public Class LongSentenceFillingPreviwe
             srchIndex = srchIndex + 1
         Loop
 
-        Return MonoRtf(answerRTextBox.Rtf)
+        Return OutPutRTF.MonoRtf(answerRTextBox.Rtf)
     End Function
 
     ''' <summary>
@@ -520,7 +512,7 @@ Public Class LongSentenceFillingPreviwe
             card = card + 1
             srchIndex = srchIndex + 1
         Loop
-        Return MonoRtf(answerRTextBox.Rtf)
+        Return OutPutRTF.MonoRtf(answerRTextBox.Rtf)
     End Function
 
 

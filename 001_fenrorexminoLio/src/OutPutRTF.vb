@@ -77,6 +77,14 @@ Public Class OutPutRTF
     End Sub
 
 
+    ''' <summary>
+    ''' Mono の .Rtf / .SelectedRtf は非ASCII文字を無効な \'＋16進4桁で書き、読み戻すと化けるので \uN? に直す。
+    ''' </summary>
+    Friend Shared Function MonoRtf(ByVal rtf As String) As String
+        If Type.GetType("Mono.Runtime") Is Nothing Then Return rtf
+        Return System.Text.RegularExpressions.Regex.Replace(rtf, "\\'([0-9A-F]{4})", Function(m) "{\uc1\u" & Convert.ToInt16(m.Groups(1).Value, 16) & "?}")
+    End Function
+
     Public Function CreateRTF(ByVal リッチテキスボックスクラス As RichTextBox) As String
         Dim 出力用文字列 As String = String.Empty
         Dim str_rtfInfo As String = String.Empty
@@ -93,7 +101,7 @@ Public Class OutPutRTF
             str_org = リッチテキスボックスクラス.Rtf
             ' Mono の .Rtf は RichEdit と違い、非ASCII文字を無効な \'＋UTF-16値の16進で（→ {\uc1\uN?}）、改行をLF、改ページを生のFFで書き、\viewkind を書かないので、以下が前提とする形に直す
             If Type.GetType("Mono.Runtime") IsNot Nothing Then
-                str_org = System.Text.RegularExpressions.Regex.Replace(str_org, "\\'([0-9A-F]{4})", Function(m) "{\uc1\u" & Convert.ToInt16(m.Groups(1).Value, 16) & "?}")
+                str_org = MonoRtf(str_org)
                 str_org = str_org.Replace(vbLf & "{\colortbl", vbCrLf & "{\colortbl").Replace("{\*\generator Mono RichTextBox;}", "\viewkind4").Replace(vbFormFeed, "\page ")
             End If
 

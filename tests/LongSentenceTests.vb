@@ -131,6 +131,8 @@ Public Class LongSentenceTests
             Assert.Contains(lf.OutputLongSentenceFillingFrames.candidateFrame.Trim(), text)
             Assert.Contains(RtfText(lf.OutputLongSentenceFillingFrames.answerFrame).Trim(), text)
             Assert.Contains(RtfText(lf.OutputLongSentenceFillingFrames.correctAnswerFrame).Trim(), text)
+            ' the key's frame closes the file: no brace is left over as text
+            Assert.DoesNotContain("}", text)
             Assert.Empty(m.Messages)
             mdi.Dispose()
         End Using
@@ -158,7 +160,24 @@ Public Class LongSentenceTests
             Assert.Equal(q.candidateList.Select(Function(b) b.word), opened.OutputLongSentenceFillingQuestionData.candidateList.Select(Function(b) b.word))
             Assert.Equal(f.answerFrame, opened.OutputLongSentenceFillingFramesData.answerFrame)
             Assert.Equal(f.correctAnswerFrame, opened.OutputLongSentenceFillingFramesData.correctAnswerFrame)
+
+            ' 出力 of the opened test writes it, not the test the wizard made last
+            TSConditionData.GetInstance.目次 = New Hashtable From {{"1.0.0", "1,True"}, {"2.0.0", "0,False"}}
+            Assert.True(lf.CreateTest())
+            Assert.True(io.Open(row))
+            Dim mdi As New frmMainMDI
+            mdi.GetType().GetMethod("OpenSaveData", Flags).Invoke(mdi, Nothing)
+            Dim rtf As String = Nothing
+            m.OnForm(Of frmOutputDialog)(
+                Sub(d)
+                    rtf = CStr(GetType(frmOutputDialog).GetMethod("GetRtfString", Flags).Invoke(d, {Member(Of frmTestEditor)(mdi, "_editor").PageSetting(1), 1}))
+                    d.Close()
+                End Sub)
+            mdi.GetType().GetMethod("OutputToolStripButton_Click", Flags).Invoke(mdi, {Nothing, EventArgs.Empty})
+            Assert.Contains(q.question.Split(vbLf(0))(0), RtfText(rtf))
+            Assert.Contains(RtfText(f.correctAnswerFrame).Trim(), RtfText(rtf))
             Assert.Empty(m.Messages)
+            mdi.Dispose()
 
             ' 削除 takes the test's files with it
             io.Delete(row)

@@ -124,6 +124,31 @@ Public Class OutputTests
     End Sub
 
     <Fact>
+    Public Sub DirectPrintingDrawsTheQueuedTestPageByPage()
+        Dim creator As TSMiniTestCreator = MakeSampleTest(TSConstants.Subject.Id.英語)
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".rtf")
+        Using word As New Registration("Word.Application", "/bin/true /Automation"), m As New Modal(DialogResult.Yes)
+            Assert.True(Output(creator, path, m))
+        End Using
+        ' Print mode queues such a file, and ProcNoWordProcesserPrint prints the queue; a short page makes the test run over.
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim d As New frmOutputDialog
+        CType(GetType(frmOutputDialog).GetField("_listTempPath", flags).GetValue(d), List(Of String)).Add(path)
+        Dim doc As Printing.PrintDocument = CType(GetType(frmOutputDialog).GetProperty("PrintDocument1", flags).GetValue(d), Printing.PrintDocument)
+        Dim preview As New Printing.PreviewPrintController
+        doc.PrintController = preview
+        doc.DefaultPageSettings.PaperSize = New Printing.PaperSize("A5", 583, 827)
+        GetType(frmOutputDialog).GetMethod("ProcNoWordProcesserPrint", flags).Invoke(d, {1})
+        IO.File.Delete(path)
+        Dim pages As Printing.PreviewPageInfo() = preview.GetPreviewPageInfo()
+        Assert.True(pages.Length >= 2)
+        For Each page As Printing.PreviewPageInfo In pages
+            Dim b As New Bitmap(page.Image)
+            Assert.True(Enumerable.Range(0, b.Width * b.Height).Any(Function(i) b.GetPixel(i Mod b.Width, i \ b.Width).GetBrightness() < 0.5))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub For国語TheTextRunsVerticallyOnALandscapePage()
         Dim creator As TSMiniTestCreator = MakeSampleTest(TSConstants.Subject.Id.国語)
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".docx")

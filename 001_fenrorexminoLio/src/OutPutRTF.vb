@@ -102,7 +102,7 @@ Public Class OutPutRTF
             ' Mono の .Rtf は RichEdit と違い、非ASCII文字を無効な \'＋UTF-16値の16進で（→ {\uc1\uN?}）、改行をLF、改ページを生のFFで書き、\viewkind を書かないので、以下が前提とする形に直す
             If Type.GetType("Mono.Runtime") IsNot Nothing Then
                 str_org = MonoRtf(str_org)
-                str_org = str_org.Replace(vbLf & "{\colortbl", vbCrLf & "{\colortbl").Replace("{\*\generator Mono RichTextBox;}", "\viewkind4").Replace(vbFormFeed, "\page ")
+                str_org = str_org.Replace(vbLf, vbCrLf).Replace("{\*\generator Mono RichTextBox;}", "\viewkind4").Replace(vbFormFeed, "\page ")
             End If
 
             'RTF情報---

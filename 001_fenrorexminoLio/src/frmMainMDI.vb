@@ -636,10 +636,8 @@ Public Class frmMainMDI
         If data.科目 = TSConstants.Subject.Id.少人数対面 Then
             dlg.ShowPrinDialog(_editorVirtical.OutputMondaiData, _editorVirtical.OutputSetsumonData, _editorVirtical.ClassName, _editorVirtical.SelectedPattern, _editorVirtical.PageSetting)
         ElseIf TSCommon.purposeType = TSConstants.TestType.Id.記述_確認テスト_２問１セット OrElse TSCommon.purposeType = TSConstants.TestType.Id.自由英作_確認テスト Then
-            ' Question and frame data come from the LongSentenceFillingPreviwe singleton, while
-            ' the new-line data comes from _editor.
-            Dim Previwe As LongSentenceFillingPreviwe = LongSentenceFillingPreviwe.GetInstance
-            dlg.ShowPrinDialog(Previwe.OutputLongSentenceFillingQuestion, Previwe.OutputLongSentenceFillingFrames, _editor.OutputLongSentenceFillingNewLineData, _editor.ClassName, _editor.SelectedPattern, _editor.PageSetting)
+            ' Question, frame and new-line data come from _editor, as for saving (a reopened test's data is there).
+            dlg.ShowPrinDialog(_editor.OutputLongSentenceFillingQuestionData, _editor.OutputLongSentenceFillingFramesData, _editor.OutputLongSentenceFillingNewLineData, _editor.ClassName, _editor.SelectedPattern, _editor.PageSetting)
         Else
             dlg.ShowPrinDialog(_editor.OutputMondaiData, _editor.OutputSetsumonData, _editor.ClassName, _editor.SelectedPattern, _editor.PageSetting)
         End If
@@ -706,8 +704,7 @@ Public Class frmMainMDI
         If data.科目 = TSConstants.Subject.Id.少人数対面 Then
             dlg.ShowOutpuDialog(_editorVirtical.OutputMondaiData, _editorVirtical.OutputSetsumonData, _editorVirtical.ClassName, _editorVirtical.SelectedPattern, _editorVirtical.PageSetting)
         ElseIf TSCommon.purposeType = TSConstants.TestType.Id.記述_確認テスト_２問１セット OrElse TSCommon.purposeType = TSConstants.TestType.Id.自由英作_確認テスト Then
-            Dim Previwe As LongSentenceFillingPreviwe = LongSentenceFillingPreviwe.GetInstance
-            dlg.ShowOutpuDialog(Previwe.OutputLongSentenceFillingQuestion, Previwe.OutputLongSentenceFillingFrames, _editor.OutputLongSentenceFillingNewLineData, _editor.ClassName, _editor.SelectedPattern, _editor.PageSetting)
+            dlg.ShowOutpuDialog(_editor.OutputLongSentenceFillingQuestionData, _editor.OutputLongSentenceFillingFramesData, _editor.OutputLongSentenceFillingNewLineData, _editor.ClassName, _editor.SelectedPattern, _editor.PageSetting)
         Else
             dlg.ShowOutpuDialog(_editor.OutputMondaiData, _editor.OutputSetsumonData, _editor.ClassName, _editor.SelectedPattern, _editor.PageSetting)
         End If

@@ -259,18 +259,20 @@ Public Class RichTextBoxWithMenu
             workText = Replace(workText, "</U>", "", 1, 1)
         Loop
 
+        ' Mono keeps a Font set before the handle is made and then gives it to all the text (when a
+        ' dialog shows, or Handle is read), so there it is dropped: each character gets its font here.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then GetType(TextBoxBase).GetField("delayed_font_or_color_change", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Me, False)
+
         ' 文字色の設定
         SelectionColor = color
 
         ' 配置の設定
         SelectionAlignment = alignment
 
-        ' Each character is appended and then found backwards, which selects the character
-        ' just added so its font can be set.
+        ' Each character's font is set at the caret first, so the character appended after
+        ' it takes that font.
         For cnt As Integer = 0 To workText.Length - 1
             Dim moji As String = workText.Substring(cnt, 1)
-            Me.AppendText(moji)
-            Me.Find(moji, RichTextBoxFinds.Reverse)
 
             Dim style As FontStyle
             If IsBetweenUTag(cnt, startList, endList) Then
@@ -286,6 +288,7 @@ Public Class RichTextBoxWithMenu
             Else
                 SelectionFont = New Font(textFont.FontFamily, Me.Font.Size, style)
             End If
+            Me.AppendText(moji)
         Next
     End Sub
 

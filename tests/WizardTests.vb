@@ -175,6 +175,22 @@ Public Class WizardTests
     End Sub
 
     <Fact>
+    Public Sub APageRangeInTheFirstRowAloneNarrowsToThosePages()
+        EditorData.Install()
+        Using m As New Modal(DialogResult.OK), w As frmWizard = Open()
+            Find(Of Button)(w, "btnNext").PerformClick()
+            Part(w, "_uctlRange", "rbnPage").Checked = True
+            Dim pages As Object = Part(w, "_uctlRange", "_uctlRangeFromTo3")
+            pages(1) = "13"
+            pages.EndNum(1) = "15"
+            Find(Of Button)(w, "btnNext").PerformClick()
+            Part(w, "_uctlVolume", "rbtAll").PerformClick()
+            ' pages 13–15 hold questions 6–10; the blank rows 2–5 add none
+            Assert.Equal("5", Part(w, "_uctlVolume", "_uctlVolumeTotalCount", "lblTotalCount").Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ThePrebuiltTestPageListsTheBooksDocumentsWhenTheWizardJumpsToIt()
         EditorData.Install()
         ' As in the main window: the wizard first opens at the book page, then is shown again at another tab

@@ -278,9 +278,11 @@ Public Class uctlRangeFromTo
                     ' nothing rather than the minimum.
                     nextTxtStart.Value = nextTxtStart.Minimum
                     nextTxtStart.Text = String.Empty
+                    monoBlank(nextTxtStart)
                     nextTxtStart.Enabled = False
                     nextTxtEnd.Value = nextTxtEnd.Minimum
                     nextTxtEnd.Text = String.Empty
+                    monoBlank(nextTxtEnd)
                     nextTxtEnd.Enabled = False
                 Next
             Else
@@ -299,6 +301,16 @@ Public Class uctlRangeFromTo
 
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' Mono puts Value back into a NumericUpDown's Text at once (and again when a box with a user
+    ''' edit loses focus), so there the edit box is blanked and the blank is not taken as a user edit.
+    ''' </summary>
+    Private Shared Sub monoBlank(ByVal box As NumericUpDown)
+        If Type.GetType("Mono.Runtime") Is Nothing Then Return
+        box.Controls.OfType(Of TextBox)().Single().Text = String.Empty
+        GetType(UpDownBase).GetProperty("UserEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(box, False)
     End Sub
 
     Private Function getNum(ByVal index As Integer, ByVal controlName As String) As String
@@ -374,6 +386,8 @@ Public Class uctlRangeFromTo
             ' fresh InitForm therefore leaves only the first row open.
             txtStart.Text = String.Empty
             txtEnd.Text = String.Empty
+            monoBlank(txtStart)
+            monoBlank(txtEnd)
         Next
 
         ' Units are hidden after every InitForm call. Set ShowUnit afterwards to display them.

@@ -131,6 +131,14 @@ Public Class frmWizard
         t.Init()
 
         Call initUCtrl()
+        ' Mono draws no digits in a right-aligned NumericUpDown, so there the number boxes of the
+        ' pages are left-aligned.
+        Dim boxes As New Stack(Of Control)(New Control() {Me})
+        Do While Type.GetType("Mono.Runtime") IsNot Nothing AndAlso boxes.Count > 0
+            Dim box As Control = boxes.Pop()
+            For Each c As Control In box.Controls : boxes.Push(c) : Next
+            If TypeOf box Is NumericUpDown Then CType(box, NumericUpDown).TextAlign = HorizontalAlignment.Left
+        Loop
         Console.WriteLine("frmWizard:New")
     End Sub
 

@@ -77,6 +77,30 @@ Public Class WizardTests
     End Sub
 
     <Fact>
+    Public Sub TheLastNumberTypedIntoThePatternBoxIsTheOneTheTestIsMadeWith()
+        EditorData.Install()
+        Using m As New Modal(DialogResult.OK), w As frmWizard = Open()
+            Part(w, "_uctlBook", "rbnEasy").PerformClick()
+            Find(Of Button)(w, "btnNext").PerformClick()
+            Dim easy As Object = Part(w, "_uctlEasy")
+            Part(easy, "UctlRangeTree1", "btnSelectAll").PerformClick()
+            Part(easy, "btnRange").PerformClick()
+            Part(easy, "rbtAll").Checked = True
+            Part(easy, "txtTotalNum").Value = 4
+            ' as a user types 3, Tab, then 1, Tab into the box: a key (WM_CHAR) into its edit box, then the focus moves on
+            Dim edit As TextBox = CType(Part(easy, "txtNum"), Control).Controls.OfType(Of TextBox)().Single()
+            For Each typed As Char In "31"
+                edit.Focus()
+                edit.SelectAll()
+                GetType(Control).GetMethod("WndProc", Flags).Invoke(edit, {Message.Create(edit.Handle, &H102, New IntPtr(AscW(typed)), IntPtr.Zero)})
+                Part(easy, "txtTotalNum").Focus()
+            Next
+            Find(Of Button)(w, "btnMake").PerformClick()
+            Assert.Equal(1, TSConditionData.GetInstance.クラス数)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DetailedRangeVolumeAndOptionCloseWithThePreviewStatusAndComeBackForTheSameBook()
         Dim appData As String = EditorData.Install()
         Using m As New Modal(DialogResult.OK), w As frmWizard = ToOption()

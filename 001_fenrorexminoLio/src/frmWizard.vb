@@ -132,12 +132,17 @@ Public Class frmWizard
 
         Call initUCtrl()
         ' Mono draws no digits in a right-aligned NumericUpDown, so there the number boxes of the
-        ' pages are left-aligned.
+        ' pages are left-aligned. A Mono box that put its Value back into an unchanged Text keeps
+        ' ChangingText set and would take the next typed number as its own change, so a typed key clears it.
         Dim boxes As New Stack(Of Control)(New Control() {Me})
         Do While Type.GetType("Mono.Runtime") IsNot Nothing AndAlso boxes.Count > 0
             Dim box As Control = boxes.Pop()
             For Each c As Control In box.Controls : boxes.Push(c) : Next
-            If TypeOf box Is NumericUpDown Then CType(box, NumericUpDown).TextAlign = HorizontalAlignment.Left
+            If TypeOf box Is NumericUpDown Then
+                CType(box, NumericUpDown).TextAlign = HorizontalAlignment.Left
+                AddHandler box.Controls.OfType(Of TextBox)().Single().KeyPress,
+                    Sub(edit As Object, k As KeyPressEventArgs) GetType(UpDownBase).GetProperty("ChangingText", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(CType(edit, Control).Parent, False)
+            End If
         Loop
         Console.WriteLine("frmWizard:New")
     End Sub

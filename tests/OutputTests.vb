@@ -139,7 +139,15 @@ Public Class OutputTests
         doc.PrintController = preview
         doc.DefaultPageSettings.PaperSize = New Printing.PaperSize("A5", 583, 827)
         GetType(frmOutputDialog).GetMethod("ProcNoWordProcesserPrint", flags).Invoke(d, {1})
+        ' the first file of a run is printed as loaded, in its own font size, not the control's default
+        Dim loaded As New RichTextBox
+        loaded.LoadFile(path, RichTextBoxStreamType.RichText)
         IO.File.Delete(path)
+        Dim printed As RichTextBox = CType(GetType(frmOutputDialog).GetField("_richTextBoxCtrl", flags).GetValue(d), RichTextBox)
+        Assert.Equal(loaded.Text, printed.Text)
+        loaded.Select(0, 1)
+        printed.Select(0, 1)
+        Assert.Equal(loaded.SelectionFont.Size, printed.SelectionFont.Size)
         Dim pages As Printing.PreviewPageInfo() = preview.GetPreviewPageInfo()
         Assert.True(pages.Length >= 2)
         For Each page As Printing.PreviewPageInfo In pages

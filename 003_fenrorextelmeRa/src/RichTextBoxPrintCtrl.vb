@@ -18,7 +18,11 @@ Public Class RichTextBoxPrintCtrl
             Dim area As Rectangle = e.MarginBounds
             Me.BorderStyle = BorderStyle.None
             Me.ScrollBars = RichTextBoxScrollBars.None
-            If Not Me.IsHandleCreated Then Me.CreateHandle()
+            ' Mono would give its pending default font to all the loaded text when it makes the handle
+            If Not Me.IsHandleCreated Then
+                GetType(TextBoxBase).GetField("delayed_font_or_color_change", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Me, False)
+                Me.CreateHandle()
+            End If
             Me.Width = area.Width
             Dim textBottom As Integer = Me.GetPositionFromCharIndex(charTo - 1).Y + Me.Font.Height
             Me.Height = textBottom + area.Height
@@ -36,9 +40,12 @@ Public Class RichTextBoxPrintCtrl
             Loop
             ' 最後のページは余白の下端まで写す（最後の行の高さは測れない）
             If nextChar = charTo Then bottom = top + area.Height
+            ' the slice is cut out first: Mono's printer draws the pixels of a source rectangle as points
             Using image As New Bitmap(area.Width, Me.Height)
                 Me.DrawToBitmap(image, New Rectangle(0, 0, area.Width, Me.Height))
-                e.Graphics.DrawImage(image, New Rectangle(area.Left, area.Top, area.Width, bottom - top), New Rectangle(0, top, area.Width, bottom - top), GraphicsUnit.Pixel)
+                Using slice As Bitmap = image.Clone(New Rectangle(0, top, area.Width, bottom - top), image.PixelFormat)
+                    e.Graphics.DrawImage(slice, New Rectangle(area.Left, area.Top, area.Width, bottom - top))
+                End Using
             End Using
             Return nextChar
         End If

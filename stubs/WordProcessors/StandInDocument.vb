@@ -28,15 +28,18 @@ Public Class StandInDocument
             pd.DocumentName = _name
             AddHandler pd.PrintPage,
                 Sub(sender As Object, e As PrintPageEventArgs)
-                    Dim y As Single = e.MarginBounds.Top
+                    ' drawn in points, the unit in which Mono's printer places and wraps text whatever the page unit
+                    e.Graphics.PageUnit = GraphicsUnit.Point
+                    Dim area As New RectangleF(e.MarginBounds.Left * 0.72F, e.MarginBounds.Top * 0.72F, e.MarginBounds.Width * 0.72F, e.MarginBounds.Height * 0.72F)
+                    Dim y As Single = area.Top
                     While lines.Count > 0
                         If lines.Peek() = vbFormFeed Then
                             lines.Dequeue()
                             Exit While
                         End If
-                        Dim h As Single = Math.Max(font.GetHeight(e.Graphics), e.Graphics.MeasureString(lines.Peek(), font, e.MarginBounds.Width).Height)
-                        If y + h > e.MarginBounds.Bottom AndAlso y > e.MarginBounds.Top Then Exit While
-                        e.Graphics.DrawString(lines.Dequeue(), font, Brushes.Black, New RectangleF(e.MarginBounds.Left, y, e.MarginBounds.Width, e.MarginBounds.Bottom - y))
+                        Dim h As Single = Math.Max(font.GetHeight(e.Graphics), e.Graphics.MeasureString(lines.Peek(), font, CInt(area.Width)).Height)
+                        If y + h > area.Bottom AndAlso y > area.Top Then Exit While
+                        e.Graphics.DrawString(lines.Dequeue(), font, Brushes.Black, New RectangleF(area.Left, y, area.Width, area.Bottom - y))
                         y += h
                     End While
                     e.HasMorePages = lines.Count > 0

@@ -20,7 +20,7 @@ Public Class RichTextBoxPrintCtrl
             Me.ScrollBars = RichTextBoxScrollBars.None
             ' Mono would give its pending default font to all the loaded text when it makes the handle
             If Not Me.IsHandleCreated Then
-                GetType(TextBoxBase).GetField("delayed_font_or_color_change", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Me, False)
+                RichTextBoxWithMenu.DropPendingFont(Me)
                 Me.CreateHandle()
             End If
             Me.Width = area.Width

@@ -259,9 +259,8 @@ Public Class RichTextBoxWithMenu
             workText = Replace(workText, "</U>", "", 1, 1)
         Loop
 
-        ' Mono keeps a Font set before the handle is made and then gives it to all the text (when a
-        ' dialog shows, or Handle is read), so there it is dropped: each character gets its font here.
-        If Type.GetType("Mono.Runtime") IsNot Nothing Then GetType(TextBoxBase).GetField("delayed_font_or_color_change", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Me, False)
+        ' Each character gets its font here, so a Font kept from before the handle is dropped.
+        DropPendingFont(Me)
 
         ' 文字色の設定
         SelectionColor = color
@@ -374,4 +373,13 @@ Public Class RichTextBoxWithMenu
         ' Full-width characters count 2 and half-width ones count 1.
         Return System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(stTarget)
     End Function
+
+    ''' <summary>
+    ''' Mono keeps a Font set before the handle is made and then gives it to all the text (when the
+    ''' handle is made, a dialog shows, or Handle is read); under Mono this drops that pending change.
+    ''' </summary>
+    Friend Shared Sub DropPendingFont(ByVal box As TextBoxBase)
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then GetType(TextBoxBase).GetField("delayed_font_or_color_change", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(box, False)
+    End Sub
+
 End Class

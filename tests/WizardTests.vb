@@ -36,6 +36,18 @@ Public Class WizardTests
         Return w
     End Function
 
+    ''' <summary>Book → 次へ → ページ範囲で指定, first row from–to → 次へ.</summary>
+    Private Shared Function ThroughPages(ByVal from As String, ByVal [to] As String) As frmWizard
+        Dim w As frmWizard = Open()
+        Find(Of Button)(w, "btnNext").PerformClick()
+        Part(w, "_uctlRange", "rbnPage").Checked = True
+        Dim pages As Object = Part(w, "_uctlRange", "_uctlRangeFromTo3")
+        pages(1) = from
+        pages.EndNum(1) = [to]
+        Find(Of Button)(w, "btnNext").PerformClick()
+        Return w
+    End Function
+
     ''' <summary>Book → 次へ → 目次で指定 (all) → 次へ: the volume page.</summary>
     Private Shared Function ToVolume() As frmWizard
         Dim w As frmWizard = Open()
@@ -186,13 +198,7 @@ Public Class WizardTests
     <Fact>
     Public Sub NextRefusesAPageRangeThatEndsBeforeItStarts()
         EditorData.Install()
-        Using m As New Modal(DialogResult.OK), w As frmWizard = Open()
-            Find(Of Button)(w, "btnNext").PerformClick()
-            Part(w, "_uctlRange", "rbnPage").Checked = True
-            Dim pages As Object = Part(w, "_uctlRange", "_uctlRangeFromTo3")
-            pages(1) = "15"
-            pages.EndNum(1) = "10"
-            Find(Of Button)(w, "btnNext").PerformClick()
+        Using m As New Modal(DialogResult.OK), w As frmWizard = ThroughPages("15", "10")
             Assert.Equal("開始値は終了値より小さい値を設定してください。", m.Messages.Single())
             Assert.Equal("[Range]", Part(w, "_state").ToString)
         End Using
@@ -201,13 +207,7 @@ Public Class WizardTests
     <Fact>
     Public Sub APageRangeInTheFirstRowAloneNarrowsToThosePages()
         EditorData.Install()
-        Using m As New Modal(DialogResult.OK), w As frmWizard = Open()
-            Find(Of Button)(w, "btnNext").PerformClick()
-            Part(w, "_uctlRange", "rbnPage").Checked = True
-            Dim pages As Object = Part(w, "_uctlRange", "_uctlRangeFromTo3")
-            pages(1) = "13"
-            pages.EndNum(1) = "15"
-            Find(Of Button)(w, "btnNext").PerformClick()
+        Using m As New Modal(DialogResult.OK), w As frmWizard = ThroughPages("13", "15")
             Part(w, "_uctlVolume", "rbtAll").PerformClick()
             ' pages 13–15 hold questions 6–10; the blank rows 2–5 add none
             Assert.Equal("5", Part(w, "_uctlVolume", "_uctlVolumeTotalCount", "lblTotalCount").Text)

@@ -78,6 +78,9 @@ Public Class HorizonalImage
 
 		Dim 行間px1 As Single = txtRtf.GetPositionFromCharIndex(txtRtf.GetFirstCharIndexFromLine(2)).Y - txtRtf.GetPositionFromCharIndex(txtRtf.GetFirstCharIndexFromLine(1)).Y
 
+		txtRtf.Dispose()
+
+		Dim selFonts As New List(Of Font)
 		Dim txtRtfBuf As New RichTextBox
 		With txtRtfBuf
 			.Margin = New Padding(0, 0, 0, 0)
@@ -160,10 +163,12 @@ Public Class HorizonalImage
 				' Single-byte Shift_JIS characters (half-width) use Century. Wider ones keep the
 				' given font family.
 				If LenB(str) = 1 Then
-					.SelectionFont = New Font("Century", font.Size, fStyle)
+					selFonts.Add(New Font("Century", font.Size, fStyle))
 				Else
-					.SelectionFont = New Font(font.FontFamily, font.Size, fStyle)
+					selFonts.Add(New Font(font.FontFamily, font.Size, fStyle))
 				End If
+				' Mono keeps the Font object in the box's text, so it is disposed only after the box.
+				.SelectionFont = selFonts(selFonts.Count - 1)
 			Next
 
 			' Selects all text, so SelectionLength is the full length, which the line count below
@@ -216,6 +221,11 @@ Public Class HorizonalImage
 
 			Dim tImage As Image
 			tImage = TrimingImage(image, 線外部幅)
+			image.Dispose()
+			txtRtfBuf.Dispose()
+			For Each selFont As Font In selFonts
+				selFont.Dispose()
+			Next
 
 			Return tImage
 		End With
@@ -238,6 +248,8 @@ Public Class HorizonalImage
 		Call SetLineFormat(txtRtf, 3, TSCommon.PixelToTwip(CInt(行間px0 * _行間)))
 
 		Dim 行間px1 As Single = txtRtf.GetPositionFromCharIndex(txtRtf.GetFirstCharIndexFromLine(2)).Y - txtRtf.GetPositionFromCharIndex(txtRtf.GetFirstCharIndexFromLine(1)).Y
+
+		txtRtf.Dispose()
 
 		Dim rImage As RichTextBox
 
@@ -298,11 +310,14 @@ Public Class HorizonalImage
 
 		Dim image As Bitmap
 		image = CType(Print(rImage, _描画サイズ, 描画サイズ), Bitmap)
+		rImage.Dispose()
 
 		image.MakeTransparent(Color.White)
 
 		Dim tImage As Image
 		tImage = TrimingImage(image, 線外部幅)
+
+		image.Dispose()
 
 		Return tImage
 
@@ -512,6 +527,7 @@ Public Class HorizonalImage
 		Dim pictRectangle As Rectangle = New Rectangle(0, 0, printRectangle.Width, printRectangle.Height)
 		g.DrawImage(bmp2, pictRectangle, printRectangle, GraphicsUnit.Pixel)
 		g.Dispose()
+		bmp2.Dispose()
 		Return bmp
 	End Function
 End Class

@@ -505,7 +505,7 @@ Public Class LongSentenceFillingPreviwe
 
             answerRTextBox.Select(i, Len(CORRECT_ANSWER_REPLACE_CHAR))
             answerRTextBox.SelectedText = answerNumberStyle(fingNum)
-            answerRTextBox.Select(i, Len(answerNumberStyle(pCandidateList(card).seq)))
+            answerRTextBox.Select(i, Len(answerNumberStyle(fingNum)))
             ' The inserted label is shown in red.
             answerRTextBox.SelectionColor = defaultCorrectAnswerColor
 

@@ -9,9 +9,9 @@ Public Class TSAppConfig
     ''' </summary>
     Private _editionId As TSConstants.Edition.Id = -1   'エディションID
     ''' <summary>
-    ''' Shared, so every New resets the flag to False for all instances.
+    ''' Per instance; New sets it to False until GetAppSetting runs.
     ''' </summary>
-    Private Shared _isInstalled As Boolean              'チェック制御用インストールフラグ
+    Private _isInstalled As Boolean              'チェック制御用インストールフラグ
 
     Public Sub New()
         _isInstalled = False

@@ -315,7 +315,7 @@ Public Class TSCommon
                 ' which is the space before the switch. For "C:\a.exe" /A (with the quotes),
                 ' LastIndexOf gives 11, Left(s, 10) keeps the quoted path, and the next line
                 ' strips the quotes.
-                sPath = Left(s, iCount - 1)
+                sPath = If(iCount > 0, Left(s, iCount - 1), s)
                 'Windows7のエクスプローラーだとパスを""で囲うので取り除く
                 sPath = sPath.Replace("""", "")
             End If
@@ -655,10 +655,10 @@ System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpszShortPath As Sys
     Public Shared Function ConvertKaigyoCodeToVbLF(ByVal value As String) As String
         Dim result As String = value
 
-        ' CRLF becomes LF first. A lone CR is then deleted, not turned into a line break, so
-        ' "a" CR "b" becomes "ab".
+        ' CRLF becomes LF first. A lone CR is then turned into LF, so
+        ' "a" CR "b" becomes "a" LF "b".
         result = result.Replace(vbCrLf, vbLf)
-        result = result.Replace(vbCr, "")
+        result = result.Replace(vbCr, vbLf)
         result = result.Replace(vbLf, vbLf)
 
         Return result
@@ -722,7 +722,7 @@ System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpszShortPath As Sys
                     Dim dt As DataTable = ReadCSV(questionPath2, "問題.asc")
                     dt.DefaultView.RowFilter = String.Empty
                     With dt.DefaultView
-                        .RowFilter = " 削除フラグ <> '1' and 問題番号 = " & mondaiNo
+                        .RowFilter = If(dt.Columns.Contains("削除フラグ"), " 削除フラグ <> '1' and ", " ") & "問題番号 = " & mondaiNo
                         returnDataTable = .ToTable
                     End With
 
@@ -865,7 +865,7 @@ System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpszShortPath As Sys
             'Shift JISで読み込む
             Dim enc As System.Text.Encoding = _
                 System.Text.Encoding.GetEncoding("shift_jis")
-            Dim tfp As New Microsoft.VisualBasic.FileIO.TextFieldParser(_path, _
+            Using tfp As New Microsoft.VisualBasic.FileIO.TextFieldParser(_path, _
                                                                         enc)
 
             'CSVの形式の設定
@@ -951,6 +951,7 @@ System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpszShortPath As Sys
             End If
 
             Return dt
+            End Using
 
         Catch ex As Exception
             Throw ex

@@ -281,10 +281,14 @@ Public Class TSCommonSetting
                 End If
             Else
                 ' CreateXmlData fills _xmlReadData in memory only and writes no file, so the open
-                ' below still fails when the file is absent, leaving the defaults in _xmlReadData.
+                ' below is skipped when the file is absent, keeping the defaults in _xmlReadData.
                 If Not System.IO.File.Exists(settingSource) Then
                     '読込先のファイルが無いならば、既定値でxmlデータを作成する
                     CreateXmlData()
+                    If mode <> CommonSettingFilePathType.originalTemp Then
+                        _xmlSaveData = _xmlReadData
+                    End If
+                    Exit Sub
                 End If
 
             End If

@@ -217,6 +217,22 @@ Public Class SerializableHashtable
     Inherits Hashtable
     Implements IXmlSerializable
 
+    Private Shared Function ResolveAllowedType(ByVal typeName As String) As Type
+        Dim t As Type = Type.GetType(typeName)
+        If t Is Nothing Then
+            Return t
+        End If
+        Dim e As Type = t
+        While e.IsArray
+            e = e.GetElementType()
+        End While
+        If e.IsPrimitive OrElse e.IsEnum OrElse e Is GetType(String) OrElse e Is GetType(Decimal) _
+            OrElse e Is GetType(DateTime) OrElse e.Assembly Is GetType(SerializableHashtable).Assembly Then
+            Return t
+        End If
+        Throw New InvalidOperationException("Unsupported type: " & typeName)
+    End Function
+
     Public Function GetSchema() As System.Xml.Schema.XmlSchema Implements System.Xml.Serialization.IXmlSerializable.GetSchema
         Return Nothing
     End Function
@@ -231,13 +247,13 @@ Public Class SerializableHashtable
         While reader.NodeType <> System.Xml.XmlNodeType.EndElement
             reader.ReadStartElement("KeyValuePair")
 
-            Dim tkey As Type = Type.GetType(reader.GetAttribute("Type"))
+            Dim tkey As Type = ResolveAllowedType(reader.GetAttribute("Type"))
             reader.ReadStartElement("Key")
             Dim keyserializer As New XmlSerializer(tkey)
             Dim key As Object = keyserializer.Deserialize(reader)
             reader.ReadEndElement()
 
-            Dim tvalue As Type = Type.GetType(reader.GetAttribute("Type"))
+            Dim tvalue As Type = ResolveAllowedType(reader.GetAttribute("Type"))
             reader.ReadStartElement("Value")
             Dim valueserializer As New XmlSerializer(tvalue)
             Dim value As Object = valueserializer.Deserialize(reader)

@@ -21,8 +21,8 @@ Public Class TSMiniTestCreator
 
     Private _classsName() As String
     ''' <summary>
-    ''' Only the duplicate checks overwrite this text, and nothing resets it. After a failed
-    ''' check it stays for later runs of this shared instance.
+    ''' Only the duplicate checks overwrite this text. CreateMiniTest resets it at the start
+    ''' of each run.
     ''' </summary>
     Private _message As String = "テストの作成に失敗しました。"
     Private _checkErrorType As CheckErrorType
@@ -83,6 +83,7 @@ Public Class TSMiniTestCreator
             Dim commonSetting As TSCommonSetting
 
             Dim dataControler As New TSMiniTestDataControler
+            _message = "テストの作成に失敗しました。"
             _condition = TSConditionData.GetInstance
 
             If _condition.目的 = TSConstants.TestType.Id.ShinchokuCheck Or _
@@ -139,7 +140,8 @@ Public Class TSMiniTestCreator
             Return True
 
         Catch ex As Exception
-            ' An exception returns False without showing any warning.
+            ' An exception shows a warning and returns False.
+            MsgBoxWrn("テストの作成に失敗しました。" & vbCrLf & ex.Message)
             Return False
 
         Finally

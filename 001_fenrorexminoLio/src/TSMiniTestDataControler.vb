@@ -296,6 +296,7 @@ Public Class TSMiniTestDataControler
                 End If
             Else 'カレント章に決まる項目が無かった場合
                 isFindChapter = False '章が決まっていない　→　未ヒット
+                isFindSection = False
                 alreadyHit = False
             End If
 
@@ -682,12 +683,16 @@ Public Class TSMiniTestDataControler
         Dim minitest As TSMiniTestFiles = TSMiniTestFiles.GetInstance
         Dim mondaiView As DataView = minitest.MondaiData.Data.Copy.DefaultView
 
+        If mondaiNoList.Count = 0 Then
+            Return mondaiView.Table.Clone
+        End If
+
         Dim wkStr1 As String = String.Empty
         For Each no As Integer In mondaiNoList
             wkStr1 &= "," & no
         Next
         ' For example, {5, 12} builds ",5,12", which becomes "問題番号 in (5,12)". An empty list
-        ' gives "問題番号 in ()".
+        ' returns an empty table with the same columns.
         mondaiView.RowFilter = "問題番号 in (" & Replace(wkStr1, ",", "", 1, 1) & ")"
 
         Return mondaiView.ToTable
@@ -841,12 +846,15 @@ Public Class TSMiniTestDataControler
             End If
 
             If choiceCount = numberOfChoiceParRow Then
-                stringList.Add(choiceString.Substring(i, choiceLength - 1))
+                stringList.Add(choiceString.Substring(i, choiceLength))
                 checkIndex = choiceString.Length - i
                 choiceLength = 0
                 choiceCount = 0
             End If
         Next
+        If choiceLength > 0 Then
+            stringList.Add(choiceString.Substring(0, choiceLength))
+        End If
 
         wkStr1 = String.Empty
 
@@ -914,6 +922,10 @@ Public Class TSMiniTestDataControler
         ' Spreads the choices evenly over the measured line count. For example, 5 choices that
         ' wrap to 2 lines give 2 per row, and wrapping to 6 lines gives 1.
         GetNumberOfChoiceParRow = IIf(numberOfChoice < maxOfLines, 1, Math.Truncate(numberOfChoice / maxOfLines))
+
+        txtRTB.Dispose()
+        FONT_MS_ZENKAKU.Dispose()
+        FONT_MS_HANKAKU.Dispose()
 
     End Function
 

@@ -109,11 +109,11 @@ Public Class TSMiniTestFileLoader
                         ' Same dotted form as 目次, built from the three tree fields.
                         r.Item("ツリー") = "." & TSCommon.NullToZero(row(32)) & "." & TSCommon.NullToZero(row(33)) & "." & TSCommon.NullToZero(row(34)) & "."
                         r.Item("変換しないフラグ") = TSCommon.NullToZero(row(35)) ' “取説上、不要項目”を、最後に保持
-                        r.Item("削除フラグ") = TSCommon.NullToZero(row(36))
+                        r.Item("削除フラグ") = If(row.Count > 36, TSCommon.NullToZero(row(36)), 0)
                         If TSCommon.purposeType = TestType.Id.S Or TSCommon.purposeType = TestType.Id.DS Then
                             ' Only S and DS fill URL from index 37. For other types the column
                             ' stays DBNull.
-                            r.Item("URL") = TSCommon.NullToString(row(37))
+                            If row.Count > 37 Then r.Item("URL") = TSCommon.NullToString(row(37))
                         End If
                         '編集用項目の追加
                         r.Item("random") = 0
@@ -132,7 +132,7 @@ Public Class TSMiniTestFileLoader
                         End If
 
                         'ヘッダとか、TestWordLevelK、T、R_1、2、削除対象はスルー
-                        If no > 0 And TSCommon.NullToZero(row(36)) <> 1 And TSCommon.NullToZero(row(0)) <> 0 Then
+                        If no > 0 And If(row.Count > 36, TSCommon.NullToZero(row(36)), 0) <> 1 And TSCommon.NullToZero(row(0)) <> 0 Then
                             ' Reached only after the first accepted row, which is taken as the
                             ' header, and only for rows whose 削除フラグ is not 1 and 問題番号 is not
                             ' 0.

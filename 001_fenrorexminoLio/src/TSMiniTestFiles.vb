@@ -1211,7 +1211,7 @@ Public Class TSMiniTestFiles
                                     Nothing))
 
             ' 最大・最小の候補からそれぞれ正解を洗い出す
-            If minpage1 > minpage2 Then
+            If minpage2 > 0 AndAlso (minpage1 = 0 OrElse minpage1 > minpage2) Then
                 _minimumPageNo = minpage2
             Else
                 _minimumPageNo = minpage1

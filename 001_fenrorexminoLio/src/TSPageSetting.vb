@@ -340,6 +340,9 @@ Public Class TSPageSetting
         _xmlReadData.obj_UnfilledSp_Left = cst_UnfilledSp_Right
         _xmlReadData.obj_UnfilledSp_Right = cst_UnfilledSp_Right
 
+        'フォントサイズ
+        _xmlReadData.obj_Font = cst_Font
+
         '行間
         _xmlReadData.obj_LineSp = cst_LineSp
 

@@ -249,9 +249,12 @@ Public Class TSRemoveTag
                     If pos_pre_start < pos_end Then
                         work_str = work_str.Remove(pos_pre_start, start_tag.Length)
                         List_start = GetList(work_str, start_tag)
+                        list_end = GetList(work_str, end_tag)
                     Else
                         s_p = s_p + 1
                     End If
+                Else
+                    s_p = s_p + 1
                 End If
             Loop
 

@@ -122,7 +122,8 @@ Public Class TSSaveOpenMiniTest
             ReadSaveListXml()
             Return True
         Catch ex As Exception
-            Throw ex
+            _saveList = InitializedListData()
+            Return False
         End Try
     End Function
 
@@ -149,7 +150,7 @@ Public Class TSSaveOpenMiniTest
         Catch ex As System.IO.FileNotFoundException
             _saveList = InitializedListData()
         Catch ex As Exception
-            _saveList = InitializedListData()
+            Throw
         End Try
     End Sub
 
@@ -752,10 +753,10 @@ Public Class TSSaveOpenMiniTest
             Dim dt As DataTable
             dt = SaveList.Copy
 
-            ' Rows are matched by save name alone, so every row with that name is removed. Row
+            ' Rows are matched by save name and save time, so only the selected save is removed. Row
             ' i of the copy is the same row as row i of SaveList.
             For i As Integer = 0 To SaveList.Rows.Count - 1
-                If SaveList.Rows(i)("保存名") = deleteData("保存名") Then
+                If SaveList.Rows(i)("保存名") = deleteData("保存名") AndAlso SaveList.Rows(i)("保存日時") = deleteData("保存日時") Then
                     dt.Rows(i).Delete()
                 End If
             Next

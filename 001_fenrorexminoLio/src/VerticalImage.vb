@@ -116,8 +116,8 @@ New List(Of Integer)
     Private _sizHeight As Double = 0.0
 
     ''' <summary>
-    ''' Besides returning the width, sets _sizWidth and _sizHeight, which GetHeight uses to spot a
-    ''' wrap and drawing uses for the rule inset and the fallback bitmap.
+    ''' Besides returning the width, sets _sizWidth and _sizHeight, which drawing uses for the rule
+    ''' inset and the fallback bitmap.
     ''' </summary>
     Private Function GetCharSize() As Double
         Dim fnt As Font = _font
@@ -227,6 +227,8 @@ New List(Of Integer)
                                     '行の最後に改行を判定した場合は、空白行を入れて終了する
                                     Exit While
                                 Else
+                                    char_tmp.char_Format.Dispose()
+                                    char_tmp.char_color.Dispose()
                                     Exit While
                                 End If
                             End If
@@ -241,6 +243,10 @@ New List(Of Integer)
                                     CRcount += 1
 
                                 End If
+                            End If
+                            If LineCount = 0 OrElse DrawLength.Chars(LineCount - 1) <> NEWLINE Then
+                                char_tmp.char_Format.Dispose()
+                                char_tmp.char_color.Dispose()
                             End If
 
                             LineCount += 1
@@ -413,7 +419,7 @@ New List(Of Integer)
 
     ''' <summary>
     ''' Adds characters one at a time, measuring them vertically in a box as tall as the limit. Once
-    ''' the width no longer equals one character width (_sizWidth), the text has wrapped into a
+    ''' the width no longer equals one character width in fnt, the text has wrapped into a
     ''' second line and the scan stops; the height of that measurement is returned. Column 1 gets
     ''' the full size, later columns the size less the indent: 400 and 20 give 380.
     ''' </summary>
@@ -423,6 +429,7 @@ New List(Of Integer)
         Try
             Dim cnt As Integer = 0
             Dim tstr As String = String.Empty
+            Dim oneWidth As Single = g.MeasureString("あ", fnt, 1000, format).Width
             While cnt < drawString.Length
                 tstr = tstr + drawString.Chars(cnt) '改行を迎えるに当たり文字列をバッファに保管
                 Dim sa As Integer = 0
@@ -436,7 +443,7 @@ New List(Of Integer)
                 '再計算
                 sz = g.MeasureString(tstr, fnt, ssize, format)
 
-                If _sizWidth <> sz.Width Then
+                If oneWidth <> sz.Width Then
                     Exit While
                 End If
 
@@ -492,9 +499,9 @@ New List(Of Integer)
                             i = 0
                     End Select
 
-                    ' Continuation columns move down by the indent, matching the shorter limit
-                    ' GetHeight gave them.
-                    If col <> 1 Then
+                    ' With top alignment, continuation columns move down by the indent, matching
+                    ' the shorter limit GetHeight gave them.
+                    If col <> 1 AndAlso _位置 = StringAlignment.Near Then
                         i += _インデント
                     End If
 
@@ -518,6 +525,8 @@ New List(Of Integer)
                                  char_tmp.char_font, _
                                  char_tmp.char_color, _
                                  twidth, i, char_tmp.char_Format)
+                    char_tmp.char_Format.Dispose()
+                    char_tmp.char_color.Dispose()
 
                     Dim tagSpace As Integer = 0
                     diffheight = 0.0

@@ -54,6 +54,11 @@ Public Class frmEditQuestion
             ' Wrong answers are kept as one "／"-separated string. For example, "A／B／C" fills boxes
             ' 1 to 3.
             Dim roSel As String() = Strings.Split(TSCommon.NullToString(rowTS("誤答群")), "／")
+            ' Only nine boxes exist, as in btnUndo_Click.
+            If roSel.Length > 9 Then
+                MsgBoxErr("編集画面の表示に失敗しました。")
+                Return False
+            End If
             If roSel.Length > 0 Then
                 Dim ii As Integer = 0
                 For Each Sel As String In roSel
@@ -187,7 +192,7 @@ Public Class frmEditQuestion
                     Dim sfs As String() = Strings.Split(NullToString(masterData.Rows(0)("誤答群")), "／")
                     For j As Integer = 1 To 9
                         txtIncorrectAnswerAfter(j).Text = ""
-                        lblIncorrectAnswerAfter(j).Text = ""
+                        lblIncorrectAnswerAfter(j).Text = lblIncorrectAnswerBefore(j).Text
                     Next
                     For k As Integer = 0 To sfs.Length - 1
                         ' Only nine boxes exist. A tenth entry ends the restore with an error,

@@ -351,7 +351,9 @@ Public Class frmMainMDI
             KazoeUniqueNoList = _editor.GetUniqueNoList()
             For Each item In KazoeUniqueNoList
                 drMiniTest = TSMiniTestDataControler.GetMondaiDataRow(item)
-                lstAudioUrl.Add(drMiniTest("URL"))
+                If drMiniTest IsNot Nothing Then
+                    lstAudioUrl.Add(drMiniTest("URL"))
+                End If
             Next
         Else
             lstAudioUrl.Add(drMiniTest("URL"))

@@ -651,6 +651,12 @@ Public Class frmOutputDialog
             wordApp.Quit()
         Catch ex As Exception
             Console.WriteLine("エラー：" + ex.Message)
+            If wordApp IsNot Nothing Then
+                Try
+                    wordApp.Quit(SaveChanges:=0)
+                Catch
+                End Try
+            End If
             If _mode = mode.output Then
                 MsgBoxErr("Wordへの出力に失敗しました。")
             Else
@@ -1100,7 +1106,7 @@ Public Class frmOutputDialog
                                             buffer = "　問" & ConvertToKanjiNum(mondaiRow("小問番号")).PadRight(3, "　"c) & "　" & mondaiRow("表示用問題文") & tanango_bango
                                             buffer = Replace(buffer, vbCrLf, vbLf)
                                             buffer = Replace(buffer, vbCr, vbLf)
-                                            buffer = Replace(buffer, vbLf, vbLf & "　　　　　")
+                                            buffer = Replace(buffer, vbLf, vbLf & "　　　　　　")
                                         Else
                                             buffer = "   " & mondaiRow("小問番号") & ". " & mondaiRow("表示用問題文") & tanango_bango
                                             buffer = Replace(buffer, vbCrLf, vbLf)

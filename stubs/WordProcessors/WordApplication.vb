@@ -9,7 +9,7 @@ Public Class WordApplication
     Public Property Visible As Boolean
     Public ReadOnly Property Documents As New WordDocuments
 
-    Public Sub Quit()
+    Public Sub Quit(Optional ByVal SaveChanges As Integer = 0)
         Documents.Opened.Clear()
     End Sub
 

@@ -278,7 +278,9 @@ Public Class frmQuestionSelect
             With .DefaultView
                 Dim filterText As String = EscapeSpecialChar(txtSearch.Text)
 
-                If TSCommon.purposeType = telmeRa.TSConstants.TestType.Id.ObjectListening OrElse
+                If filterText.Length = 0 Then
+                    .RowFilter = String.Empty
+                ElseIf TSCommon.purposeType = telmeRa.TSConstants.TestType.Id.ObjectListening OrElse
                     TSCommon.purposeType = telmeRa.TSConstants.TestType.Id.ReadAloud Then
                     ' The filter is set on the DefaultView of the caller's DataTable, so it is
                     ' still applied there after the dialog closes.

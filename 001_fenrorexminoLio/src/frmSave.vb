@@ -166,7 +166,17 @@ Public Class frmSave
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        If MsgBox.MsgBoxOKCancel("データ '" & _selectedDataName & "' を削除します。" & vbNewLine & _
+        Dim delRowIndex As Integer = -1
+        For index As Integer = 0 To spdSave_Sheet1.Rows.Count - 1
+            If spdSave_Sheet1.GetValue(index, Column.saveName).Equals(txtPath.Text) AndAlso (delRowIndex < 0 OrElse index = spdSave_Sheet1.ActiveRowIndex) Then
+                delRowIndex = index
+            End If
+        Next
+        If delRowIndex < 0 Then
+            Exit Sub
+        End If
+
+        If MsgBox.MsgBoxOKCancel("データ '" & txtPath.Text & "' を削除します。" & vbNewLine & _
                   "よろしいですか？") = Windows.Forms.DialogResult.Cancel Then
             Exit Sub
         End If
@@ -174,7 +184,7 @@ Public Class frmSave
         Dim saveExe As TSSaveOpenMiniTest = TSSaveOpenMiniTest.GetInstance
         ' This uses the same row-index mapping as the replace in btnSave_Click. Init then rebuilds
         ' the subject list, and reselecting the subject reloads the grid.
-        saveExe.Delete(saveExe.SaveList.Rows(spdSave_Sheet1.ActiveRowIndex))
+        saveExe.Delete(saveExe.SaveList.Rows(delRowIndex))
         Init()
     End Sub
 

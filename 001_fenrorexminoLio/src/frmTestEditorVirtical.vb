@@ -309,7 +309,7 @@ Public Class frmTestEditorVirtical
 
                     End If
 
-                    activeEditor.hScrollBar.Value -= intPositionStep
+                    activeEditor.hScrollBar.Value = Math.Max(activeEditor.hScrollBar.Minimum, activeEditor.hScrollBar.Value - intPositionStep)
                 End If
             ElseIf intRight <= Me.PointToClient(pntScreen).X Then
                 ' Same limit as vertical scrolling, using the tab control's width instead of its

@@ -541,10 +541,12 @@ Public Class frmVolumeDetail
                 all_flg = True
             Else
 
-                If Not (rowNoArray.Contains(_cr(i).Row)) Then
-                    ' 選択した対象を求める
-                    rowNoArray.Add(_cr(i).Row)
-                End If
+                For r As Integer = _cr(i).Row To _cr(i).Row + _cr(i).RowCount - 1
+                    If Not (rowNoArray.Contains(r)) Then
+                        ' 選択した対象を求める
+                        rowNoArray.Add(r)
+                    End If
+                Next
             End If
         Next
 
@@ -593,6 +595,7 @@ Public Class frmVolumeDetail
                 loadvalue = .GetText(idx, column.defaultval).ToString
                 bufValue = CType(IIf(loadvalue.Equals("0"), False, True), Boolean)
                 cVal = TSCommon.NullToZero(.GetText(idx, column.key))
+                done = False
 
                 ' ContainsKey matches only when the stored key is an Integer equal to cVal.
                 If ht.ContainsKey(cVal) Then

@@ -907,8 +907,7 @@ Public Partial Class uctlBook
                     rbnLongSentence.Checked = True
                     rbnDetail.Checked = True
                     _tsConditionData.目的 = TSConstants.TestType.Id.長文テスト_こだわり作成
-                End If
-                If rbnListening.Enabled = True Then
+                ElseIf rbnListening.Enabled = True Then
                     rbnListening.Checked = True
                     rbnDetail.Checked = True
                     _tsConditionData.目的 = TSConstants.TestType.Id.リスニングテスト_こだわり作成

@@ -165,7 +165,7 @@ Public Class uctlEasy
         With Me.btnRange
             .ImageList = imgList
             .Tag = TSConstants.wizardBtnIndex.btnRange
-            .ImageIndex = 1
+            .ImageIndex = 0
         End With
 
         Console.WriteLine("uctlEasy:New:end")

@@ -124,7 +124,7 @@ Public Class uctlEditMenu
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
 
-        Dim frm As New frmQuestionSelect2
+        Using frm As New frmQuestionSelect2
         ' The dialog gets the current question tables, pattern and number as they stand, so the
         ' host must set them before the click.
         If frm.AddQuestion(_outputMondaiData, _currentPattern, _selectedMondaiNo) Then
@@ -134,12 +134,13 @@ Public Class uctlEditMenu
         Else
             'CANCEL
         End If
+        End Using
 
     End Sub
 
     Private Sub btnChange_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSwich.Click
 
-        Dim frm As New frmQuestionSelect2
+        Using frm As New frmQuestionSelect2
         If frm.ChangeQuestion(_outputMondaiData, _currentPattern, _selectedMondaiNo) Then
             'OK
             RaiseEvent ChangekEvent(frm.SelectedQuestionData)
@@ -147,16 +148,18 @@ Public Class uctlEditMenu
         Else
             'CANCEL
         End If
+        End Using
 
     End Sub
 
     Private Sub btnEditQuestion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditQuestion.Click
 
-        Dim frm As New frmEditQuestion
+        Using frm As New frmEditQuestion
         If frm.ShowForm(_selectedMondaiNo) Then
             RaiseEvent EditEvent(frm.EditedMondaiData)
             Me.Visible = False
         End If
+        End Using
 
     End Sub
 
@@ -173,11 +176,12 @@ Public Class uctlEditMenu
 
     Private Sub btnEditComment_Click(sender As System.Object, e As System.EventArgs) Handles btnEditComment.Click
 
-        Dim frm As New frmEditComment
+        Using frm As New frmEditComment
         If frm.ShowForm(_selectedComment) Then
             RaiseEvent CommentEditEvent(frm.EditedTextWithTag)
             Me.Visible = False
         End If
+        End Using
 
     End Sub
 

@@ -285,9 +285,10 @@ Public Class uctlRange2
         End If
 
         folderBrowser = New FolderBrowserDialog
+        Using folderBrowser
         folderBrowser.Description = "コピー先のフォルダを指定してください。"
         folderBrowser.RootFolder = Environment.SpecialFolder.Desktop
-        folderBrowser.SelectedPath = Environment.SpecialFolder.Desktop
+        folderBrowser.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
         folderBrowser.ShowNewFolderButton = True
         If folderBrowser.ShowDialog(Me) = DialogResult.OK Then
             Console.WriteLine(folderBrowser.SelectedPath)
@@ -300,7 +301,8 @@ Public Class uctlRange2
                     IO.Directory.CreateDirectory(directory)
                 End If
             Catch ex As Exception
-
+                MsgBox.MsgBoxErr("コピー先フォルダの作成に失敗しました。:" & directory)
+                Exit Sub
             End Try
 
             Dim selectedItem As String
@@ -349,6 +351,7 @@ Public Class uctlRange2
             Const completedMessage As String = "ファイルの保存が完了しました。"
             MsgBox.MsgBoxInf(completedMessage + vbCrLf + vbCrLf + directory)
         End If
+        End Using
     End Sub
 
     ''' <summary>

@@ -402,11 +402,13 @@ Public Class uctlRangeFromTo
 
         ' The flag is cleared first, so IsValid stays False unless both checks pass.
         _validate = False
+        _ErrorCode = 0
 
         'Input check 1 : [空文字禁止]
         Dim chk1 As Boolean = True 'check 1 = True
 
-        ' Only rows whose two boxes are both enabled take part in the blank check.
+        ' Only rows whose two boxes are both enabled take part in the blank check. Row 1 must be
+        ' filled; a later row may be left blank but not half filled.
         For index As Integer = 5 To 1 Step -1
 
             Dim txtStart As NumericUpDown = CType(Controls("txtStart" & index), NumericUpDown)
@@ -415,8 +417,9 @@ Public Class uctlRangeFromTo
             If (txtStart.Enabled AndAlso txtEnd.Enabled) Then
                 If (Not String.IsNullOrEmpty(txtStart.Text) AndAlso Not String.IsNullOrEmpty(txtEnd.Text)) Then
                     chk1 = True
-                Else
+                ElseIf index = 1 OrElse String.IsNullOrEmpty(txtStart.Text) <> String.IsNullOrEmpty(txtEnd.Text) Then
                     chk1 = False
+                    Exit For
 
                 End If
 

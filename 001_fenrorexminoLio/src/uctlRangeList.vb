@@ -66,12 +66,12 @@ Public Class uctlRangeList
             Dim NoBreak As Boolean = False
             Dim Current As DictionaryEntry
             Dim cnt As Boolean
-            Dim pre As Boolean
-            Dim FirstRoop As Boolean = True
+            Dim pre As Boolean = True
+            Dim FirstRoop As Boolean = False
 
             With Condition
                 For Each Current In Condition
-                    If .Values().Equals(0) Then
+                    If Current.Value.Equals(0) Then
                         cnt = False
                     Else
                         cnt = True
@@ -290,9 +290,11 @@ Public Class uctlRangeList
             If selCells(slctIdx).Row = -1 Then
                 selectAll = True
             Else
-                If Not (slctlst.Contains(selCells(slctIdx).Row)) Then
-                    Call slctlst.Add(selCells(slctIdx).Row)
-                End If
+                For selRow As Integer = selCells(slctIdx).Row To selCells(slctIdx).Row + selCells(slctIdx).RowCount - 1
+                    If Not (slctlst.Contains(selRow)) Then
+                        Call slctlst.Add(selRow)
+                    End If
+                Next
             End If
 
         Next
@@ -312,11 +314,15 @@ Public Class uctlRangeList
             With Me.spdList.ActiveSheet
 
                 For tabidx As Integer = 0 To .RowCount - 1
+                    _baseCondition(TSCommon.NullToZero(.GetText(tabidx, column.key))) = 0
+                Next
+
+                For tabidx As Integer = 0 To .RowCount - 1
 
                     tabno = TSCommon.NullToZero(.GetText(tabidx, column.key))
-                    ' Items are keyed by their item number, not the row index; rows outside the
-                    ' selection are stored as 0.
-                    _baseCondition(tabno) = IIf(slctlst.Contains(tabidx), 1, 0)
+                    ' Items are keyed by their item number, not the row index; items with no
+                    ' selected row are stored as 0.
+                    If slctlst.Contains(tabidx) Then _baseCondition(tabno) = 1
 
                 Next
 
@@ -344,6 +350,7 @@ Public Class uctlRangeList
                     strVal = .GetText(tabidx, column.defaultval)
                     selected = IIf(strVal.Equals("0"), False, True)
                     id = TSCommon.NullToZero(.GetText(tabidx, column.key))
+                    fromCondition = False
                     If (Me.Condition.ContainsKey(id)) Then
                         ' Only a stored value equal to Integer 0 counts as unselected; any other
                         ' value selects the row.

@@ -236,8 +236,8 @@ Public Class uctlVolumeCondition
     Private Function isAllSelect(ByVal ht As Hashtable) As Boolean
 
         Dim hasChanged As Boolean = False
-        Dim isFirst As Boolean = True
-        Dim bkval As Boolean
+        Dim isFirst As Boolean = False
+        Dim bkval As Boolean = True
         For Each de As DictionaryEntry In ht
 
             Dim curval As Boolean = IIf(de.Value.Equals(0), False, True)

@@ -103,6 +103,7 @@ Public Class uctlVolumeTotalCount
     Public Sub New(ByVal maxmum As Decimal)
         InitializeComponent()
         Me._maxnum = maxmum
+        Me.txtNum.Maximum = Me._maxnum
         Me.Mode = zkTEClassLib.TSConstants.wizardStep.step3
     End Sub
 
@@ -118,6 +119,7 @@ Public Class uctlVolumeTotalCount
     Public Sub New(ByVal maxmum As Decimal, ByVal mode As zkTEClassLib.TSConstants.wizardStep)
         InitializeComponent()
         Me._maxnum = maxmum
+        Me.txtNum.Maximum = Me._maxnum
         Me.Mode = mode
     End Sub
 

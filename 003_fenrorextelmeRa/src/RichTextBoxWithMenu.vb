@@ -27,8 +27,8 @@ Public Class RichTextBoxWithMenu
         End Get
         Set(ByVal value As String)
 
-            ' Cleared first because SetText only appends. The TextWithTag setter has no such
-            ' step, so it appends after any existing content.
+            ' Cleared first because SetText only appends. The TextWithTag setter does the
+            ' same.
             MyBase.Text = ""
 
             ' 表示
@@ -44,6 +44,8 @@ Public Class RichTextBoxWithMenu
     ''' <remarks>DBへ登録するためタグをテキストへ埋め込みます</remarks>
     Public Property TextWithTag() As String
         Set(ByVal value As String)
+
+            MyBase.Text = ""
 
             ' 表示
             SetText(value, HorizontalAlignment.Left, System.Drawing.Color.Black, New Font("ＭＳ ゴシック", 9))
@@ -62,8 +64,7 @@ Public Class RichTextBoxWithMenu
     ''' <remarks>-</remarks>
     Public ReadOnly Property LineCount() As Integer
         Get
-            SelectAll()
-            Return GetLineFromCharIndex(SelectionLength) + 1
+            Return GetLineFromCharIndex(TextLength) + 1
         End Get
     End Property
 

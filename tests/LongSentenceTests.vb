@@ -186,6 +186,13 @@ Public Class LongSentenceTests
     End Sub
 
     <Fact>
+    Public Sub TheKeyLabelsABlankPastTheFortySixthWordOfThePassage()
+        Dim blanks As New List(Of BlanksList) From {New BlanksList With {.seq = 50, .word = "goes"}}
+        Dim key As String = RtfText(LongSentenceFillingPreviwe.GetInstance.createCorrectAnswerFrame(blanks, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "template_answer.rtf")))
+        Assert.Contains("（1）＿＿ア＿＿", key)
+    End Sub
+
+    <Fact>
     Public Sub BlanksAreTheAskedNumberOfMarksWhoseWordsAreChosen()
         Const passage As String = "<Q words=""noun"" noConvert=""true"">Tom</Q> <Q words=""verb"">Lives</Q> in <Q words=""place,noun"">Town</Q> by <Q words=""article"">the</Q> sea."
         Dim lf As LongSentenceFillingPreviwe = LongSentenceFillingPreviwe.GetInstance

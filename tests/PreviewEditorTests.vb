@@ -110,6 +110,14 @@ Public Class PreviewEditorTests
         Return CInt(lacking("問題番号"))
     End Function
 
+    ' The question image drops an underline nested in another; the text after it keeps its own.
+    <Fact>
+    Public Sub ANestedUnderlineFollowedByTwoMoreIsCleanedForTheQuestionImage()
+        Dim cleaned As Task(Of String) = Task.Run(Function() New TSRemoveTag("<U>", "</U>").RemoveTag("<U>a<U>b</U>c</U>d<U>e</U>f<U>g</U>"))
+        Assert.True(cleaned.Wait(5000))
+        Assert.Equal("<U>abc</U>d<U>e</U>f<U>g</U>", cleaned.Result)
+    End Sub
+
     <Fact>
     Public Sub CreatePreviewsOneTabPerPatternWithTheChosenQuestions()
         Using m As New Modal

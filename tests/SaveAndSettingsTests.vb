@@ -53,15 +53,15 @@ Public Class SaveAndSettingsTests
         End Using
     End Sub
 
-    ''' <summary>Opens the open dialog, picks the row named name and runs the given button.</summary>
-    Private Shared Function OpenDialog(ByVal name As String, ByVal button As String, ByRef listed As Integer) As Boolean
+    ''' <summary>Opens the open dialog, picks the row named name, types typed (or name) and runs the given button.</summary>
+    Private Shared Function OpenDialog(ByVal name As String, ByVal button As String, ByRef listed As Integer, Optional ByVal typed As String = Nothing) As Boolean
         Dim rows As Integer = -1, failure As Exception = Nothing
         Using m As New Modal()
             m.OnForm(Of frmSave)(Sub(f)
                                      Dim sheet As FarPoint.Win.Spread.SheetView = Find(Of FarPoint.Win.Spread.FpSpread)(f, "spdSave").ActiveSheet
                                      Dim i As Integer = sheet.GetDataView(False).ToTable.AsEnumerable.ToList.FindIndex(Function(r) CStr(r("保存名")) = name)
                                      sheet.SetActiveCell(i, 0)
-                                     Find(Of TextBox)(f, "txtPath").Text = name
+                                     Find(Of TextBox)(f, "txtPath").Text = If(typed, name)
                                      f.BeginInvoke(New MethodInvoker(Sub()
                                                                          Try
                                                                              Find(Of Button)(f, button).PerformClick()
@@ -109,6 +109,17 @@ Public Class SaveAndSettingsTests
         Assert.False(OpenDialog("消す", "btnDelete", listed))
         Assert.Equal(0, listed)
         Assert.Empty(SavedFiles)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteTakesTheTestWhoseNameIsTypedNotTheActiveRow()
+        EditorData.Install()
+        SaveAs("A")
+        SaveAs("B")
+        Dim listed As Integer
+        Assert.False(OpenDialog("A", "btnDelete", listed, "B"))
+        Assert.Equal(1, listed)
+        Assert.Equal({"A"}, TSSaveOpenMiniTest.GetInstance.SaveList.AsEnumerable.Select(Function(r) CStr(r("保存名"))).ToArray)
     End Sub
 
     <Fact>

@@ -162,6 +162,39 @@ Public Class WizardTests
     End Sub
 
     <Fact>
+    Public Sub NarrowingKeepsEveryRowOfADragSelectedRange()
+        EditorData.Install()
+        Using m As New Modal(DialogResult.OK), w As frmWizard = ToVolume()
+            Part(w, "_uctlVolume", "rbtAll").PerformClick()
+            m.OnForm(Of frmVolumeDetail)(Sub(f)
+                                             Find(Of RadioButton)(f, "rbnDetail1").Checked = True
+                                             Dim sheet As FarPoint.Win.Spread.SheetView = Find(Of FarPoint.Win.Spread.FpSpread)(f, "spdList").ActiveSheet
+                                             sheet.ClearSelection()
+                                             sheet.AddSelection(0, -1, 2, -1)
+                                             Find(Of Button)(f, "btnOK").PerformClick()
+                                         End Sub)
+            Part(w, "_uctlVolume", "_uctlVolumeTotalCount", "btnDetail").PerformClick()
+            Dim narrowed As Hashtable = TSConditionData.GetInstance.絞込み条件１
+            Assert.Equal(New Object() {1, 1, 0}, New Object() {narrowed(1), narrowed(2), narrowed(3)})
+        End Using
+    End Sub
+
+    ' 目次で指定: two items of one section, after a section of an earlier chapter, are both kept
+    ' (the sample 目次 has one section a chapter, so 1.2.0 stands for a second one).
+    <Fact>
+    Public Sub TheRangeKeepsBothItemsOfASectionThatFollowsAnEarlierChaptersSection()
+        EditorData.Install()
+        TSCommon.purposeType = TSConstants.TestType.Id.miniTestNomal
+        Assert.True(TSMiniTestFiles.GetInstance.LoadFiles(TSConstants.Subject.Id.english, "0001", "001", True))
+        With TSConditionData.GetInstance
+            .出題範囲指定方法 = TSConstants.conditionWay_range.index
+            .目次 = New Hashtable From {{"1.1.0", "0,False"}, {"1.2.0", "1,True"}, {"2.1.1", "1,True"}, {"2.1.2", "1,True"}}
+        End With
+        Dim kept As DataTable = New TSMiniTestDataControler().NarrowDownToRangesData(TSMiniTestFiles.GetInstance.MondaiData.Data)
+        Assert.Equal({6, 7, 8, 9, 10}, kept.AsEnumerable.Select(Function(r) CInt(r("問題番号"))).OrderBy(Function(n) n).ToArray)
+    End Sub
+
+    <Fact>
     Public Sub QuestionsPickedOneByOneAreStoredForTheRow()
         EditorData.Install()
         Using m As New Modal(DialogResult.OK), w As frmWizard = ToVolume()

@@ -3,7 +3,7 @@ Imports System.Text
 Imports Xunit
 Imports fenrorex.minoLio
 
-''' <summary>001: a book's 教材定義.ini (CP932, Japanese keys) read through IniFile from a Japanese path.</summary>
+''' <summary>The editor: a book's 教材定義.ini (CP932, Japanese keys) read through IniFile from a Japanese path.</summary>
 Public Class IniFileTests
 
     ''' <summary>Writes 教材定義.ini in CP932 under …\英語\単文問題 and returns an IniFile on it.</summary>

@@ -1,6 +1,6 @@
 Imports Xunit
 
-''' <summary>002: the launcher's start check.</summary>
+''' <summary>The launcher's start check.</summary>
 Public Class LauncherTests
 
     <Fact>

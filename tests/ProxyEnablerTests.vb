@@ -2,7 +2,7 @@ Imports System.Net
 Imports System.Threading
 Imports Xunit
 
-''' <summary>004: the start-up check of whether the test URL answers, directly or through a proxy.</summary>
+''' <summary>ProxyEnabler: the start-up check of whether the test URL answers, directly or through a proxy.</summary>
 Public Class ProxyEnablerTests
 
     ''' <summary>Serves one request on a free loopback port with the given status.</summary>

@@ -1,7 +1,7 @@
 Imports Xunit
 Imports fenrorex.telmeRa
 
-''' <summary>003: the rich text box whose underlines go in and out as &lt;U&gt; tags (問題編集, the output body).</summary>
+''' <summary>fenrorex.telmeRa: the rich text box whose underlines go in and out as &lt;U&gt; tags (問題編集, the output body).</summary>
 Public Class RichTextBoxWithMenuTests
 
     <Theory>

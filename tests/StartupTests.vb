@@ -4,7 +4,7 @@ Imports fenrorex.minoLio
 Imports fenrorex.telmeRa
 
 ''' <summary>
-''' 001: the editor's start (settings, subject folders, edition check, book list, setting files) and
+''' The editor's start (settings, subject folders, edition check, book list, setting files) and
 ''' the main window's own jobs: exit, tool bar, About, the gaiji item.
 ''' </summary>
 Public Class StartupTests

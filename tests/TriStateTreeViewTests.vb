@@ -1,7 +1,7 @@
 Imports Xunit
 Imports fenrorex.telmeRa.TriStateTreeViewControls
 
-''' <summary>003: the tri-state tree of the range page (a chapter and its sections).</summary>
+''' <summary>fenrorex.telmeRa: the tri-state tree of the range page (a chapter and its sections).</summary>
 Public Class TriStateTreeViewTests
 
     ''' <summary>Clicks a node's check box as the mouse does.</summary>

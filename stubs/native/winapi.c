@@ -8,7 +8,7 @@
  * taking as many bytes as the string had characters; a cut inside a multi-byte character fails
  * with "Partial byte sequence". So every such buffer is left holding single-byte characters.
  *
- * Built by 003_fenrorextelmeRa/src/fenrorextelmeRa.vbproj: gcc -shared -fPIC -o libwinapi.so winapi.c
+ * Built by src/fenrorex.telmeRa/fenrorextelmeRa.vbproj: gcc -shared -fPIC -o libwinapi.so winapi.c
  */
 #include <stdint.h>
 #include <stdio.h>

@@ -1,4 +1,4 @@
-' Stand-in for FarPoint Spread for WinForms (FarPoint.Win.Spread.CellType), written from 001's
+' Stand-in for FarPoint Spread for WinForms (FarPoint.Win.Spread.CellType), written from the editor's
 ' callers only. A cell type decides how a cell's value shows (text or a drawn check box, button or
 ' option marks), how typed text becomes a value, and whether a click edits, ticks or presses it.
 ' The header and corner renderers keep what the designers give them.

@@ -1,4 +1,4 @@
-' Stand-in for FarPoint Spread for WinForms (FarPoint.Win.Spread.FpSpread), written from 001's
+' Stand-in for FarPoint Spread for WinForms (FarPoint.Win.Spread.FpSpread), written from the editor's
 ' callers only. The control shows its active SheetView through a DataGridView in virtual mode: the
 ' sheet stays the one place that holds values, selection and the active cell, and the grid only
 ' draws them. Clicks select (by cell or by row, singly or several as the operation mode says),

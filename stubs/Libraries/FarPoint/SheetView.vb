@@ -1,4 +1,4 @@
-' Stand-in for FarPoint Spread for WinForms (FarPoint.Win.Spread): the sheet, written from 001's
+' Stand-in for FarPoint Spread for WinForms (FarPoint.Win.Spread): the sheet, written from the editor's
 ' callers only. A SheetView holds rows, columns and cell values, or binds them to a DataTable /
 ' DataView (each column reads and writes the field named by its DataField; other columns keep
 ' their own values), and keeps the active cell and the selected ranges. FpSpread shows it.

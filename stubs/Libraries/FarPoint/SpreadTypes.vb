@@ -1,6 +1,6 @@
 ' Stand-in for FarPoint Spread for WinForms: the small types around the grid (enumerations, styles,
 ' skins, renderers, scroll-bar and input-map settings, event arguments, and the FarPoint.Win
-' check box / button / picture), written from 001's callers only. Style, skin and renderer objects
+' check box / button / picture), written from the editor's callers only. Style, skin and renderer objects
 ' keep what the designers give them; FpSpread applies their colours where the grid can.
 
 Namespace FarPoint.Win

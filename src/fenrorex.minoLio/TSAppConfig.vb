@@ -34,7 +34,7 @@ Public Class TSAppConfig
         End Get
     End Property
 
-    Public ReadOnly Property EditionId() As zkTEClassLib.TSConstants.Edition.Id
+    Public ReadOnly Property EditionId() As fenrorex.telmeRa.TSConstants.Edition.Id
         Get
             Return _editionId
         End Get

@@ -144,7 +144,7 @@ Public Class TSMiniTestFiles
     ''' <summary>編集問題データ</summary>
     Private _editedMondaiData As MondaiData
     ''' <summary>教科のID</summary>
-    Private _subjectId As zkTEClassLib.TSConstants.Subject.Id
+    Private _subjectId As fenrorex.telmeRa.TSConstants.Subject.Id
     ''' <summary>書籍コード</summary>
     Private _bookCd As String
     ''' <summary>書籍のバージョン</summary>
@@ -157,7 +157,7 @@ Public Class TSMiniTestFiles
 
 #Region "property"
     ''' <summary>教科コード</summary>
-    Public ReadOnly Property SubjectId() As zkTEClassLib.TSConstants.Subject.Id
+    Public ReadOnly Property SubjectId() As fenrorex.telmeRa.TSConstants.Subject.Id
         Get
             Return _subjectId
         End Get
@@ -707,7 +707,7 @@ Public Class TSMiniTestFiles
     ''' <param name="isInstalled">インストール対象フォルダかのフラグ</param>
     ''' <returns></returns>
     ''' <remarks>呼び出される処理</remarks>
-    Public Function LoadFiles(ByVal subjectId As zkTEClassLib.TSConstants.Subject.Id, _
+    Public Function LoadFiles(ByVal subjectId As fenrorex.telmeRa.TSConstants.Subject.Id, _
                             ByVal bookCd As String, ByVal bookVersion As String, _
                             ByVal isInstalled As Boolean) As Boolean
 
@@ -1078,8 +1078,8 @@ Public Class TSMiniTestFiles
                 .Name = "問題.asc"
                 ' POST and ADDITIONAL tests load by the name without extension. They skip both the
                 ' local edits and the usage history.
-                If TSCommon.purposeType = zkTEClassLib.TSConstants.TestType.Id.POST _
-                    OrElse TSCommon.purposeType = zkTEClassLib.TSConstants.TestType.Id.ADDITIONAL Then
+                If TSCommon.purposeType = fenrorex.telmeRa.TSConstants.TestType.Id.POST _
+                    OrElse TSCommon.purposeType = fenrorex.telmeRa.TSConstants.TestType.Id.ADDITIONAL Then
                     If Not .Name.Equals(String.Empty) Then
                         dt = loader.LoadJpgFiles("問題", _progressBar)
                     End If
@@ -1337,8 +1337,8 @@ Public Class TSMiniTestFiles
                     End If
 
                     ' 属性値 is added only for POST and ADDITIONAL tests.
-                    If TSCommon.purposeType = zkTEClassLib.TSConstants.TestType.Id.POST _
-                        OrElse TSCommon.purposeType = zkTEClassLib.TSConstants.TestType.Id.ADDITIONAL Then
+                    If TSCommon.purposeType = fenrorex.telmeRa.TSConstants.TestType.Id.POST _
+                        OrElse TSCommon.purposeType = fenrorex.telmeRa.TSConstants.TestType.Id.ADDITIONAL Then
                         If Not .Columns.Contains("属性値") Then
                             .Columns.Add("属性値")
                         End If
@@ -1453,7 +1453,7 @@ Public Class TSMiniTestFiles
     ''' <param name="bookVersion">書籍のバージョン </param>
     ''' <param name="isInstalled">インストール対象フォルダかのフラグ </param>
     ''' <remarks></remarks>
-    Public Sub Init(ByVal subjectId As zkTEClassLib.TSConstants.Subject.Id, ByVal bookCd As String, ByVal bookVersion As String, ByVal isInstalled As Boolean)
+    Public Sub Init(ByVal subjectId As fenrorex.telmeRa.TSConstants.Subject.Id, ByVal bookCd As String, ByVal bookVersion As String, ByVal isInstalled As Boolean)
         Try
             ' Everything is cleared first, and only then are the book identity values set.
             Init()
@@ -1475,7 +1475,7 @@ Public Class TSMiniTestFiles
 
         ' The folder comes from the isInstalled argument. The loader later uses the field set by
         ' Init, and the two agree when called through LoadFiles.
-        Dim folder As String = TSCommon.QuestionFolderPath(isInstalled, _subjectId, _bookCd, _bookVersion, zkTEClassLib.TSConstants.TestType.Id.MINI)
+        Dim folder As String = TSCommon.QuestionFolderPath(isInstalled, _subjectId, _bookCd, _bookVersion, fenrorex.telmeRa.TSConstants.TestType.Id.MINI)
 
         Dim ini As New IniFile
 

@@ -7,24 +7,24 @@ Public Class TSPageSetting_CurrentPattern
     ''' Until SetProperty is called, each field holds its type's default value. This class never
     ''' reads a settings file.
     ''' </summary>
-    Private _fontSize As zkTEClassLib.TSConstants.Layout.FontSize.Id
-    Private _paperGyoukan As zkTEClassLib.TSConstants.Layout.LineSpace.Id
-    Private _paperMarginTop As zkTEClassLib.TSConstants.Layout.MarginSize.Id
-    Private _paperMarginBottom As zkTEClassLib.TSConstants.Layout.MarginSize.Id
-    Private _paperMarginLeft As zkTEClassLib.TSConstants.Layout.MarginSize.Id
-    Private _paperMarginRight As zkTEClassLib.TSConstants.Layout.MarginSize.Id
-    Private _paperSize As zkTEClassLib.TSConstants.Layout.PaperSize.Id
+    Private _fontSize As fenrorex.telmeRa.TSConstants.Layout.FontSize.Id
+    Private _paperGyoukan As fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id
+    Private _paperMarginTop As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id
+    Private _paperMarginBottom As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id
+    Private _paperMarginLeft As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id
+    Private _paperMarginRight As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id
+    Private _paperSize As fenrorex.telmeRa.TSConstants.Layout.PaperSize.Id
 
     ''' <summary>
     ''' パラメータの一括設定
     ''' </summary>
-    Public Sub SetProperty(ByVal fontSize As zkTEClassLib.TSConstants.Layout.FontSize.Id,
-                           ByVal paperGyoukan As zkTEClassLib.TSConstants.Layout.LineSpace.Id,
-                           ByVal paperMarginTop As zkTEClassLib.TSConstants.Layout.MarginSize.Id,
-                           ByVal paperMarginBottom As zkTEClassLib.TSConstants.Layout.MarginSize.Id,
-                           ByVal paperMarginLeft As zkTEClassLib.TSConstants.Layout.MarginSize.Id,
-                           ByVal paperMarginRight As zkTEClassLib.TSConstants.Layout.MarginSize.Id,
-                           ByVal paperSize As zkTEClassLib.TSConstants.Layout.PaperSize.Id)
+    Public Sub SetProperty(ByVal fontSize As fenrorex.telmeRa.TSConstants.Layout.FontSize.Id,
+                           ByVal paperGyoukan As fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id,
+                           ByVal paperMarginTop As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id,
+                           ByVal paperMarginBottom As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id,
+                           ByVal paperMarginLeft As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id,
+                           ByVal paperMarginRight As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id,
+                           ByVal paperSize As fenrorex.telmeRa.TSConstants.Layout.PaperSize.Id)
 
         ' All seven values are replaced together with no range check. The four margins share
         ' one type, so swapped margin arguments still compile. Their order is top, bottom,
@@ -39,7 +39,7 @@ Public Class TSPageSetting_CurrentPattern
     End Sub
 
     ''' <summary>余白(上)</summary>
-    Public ReadOnly Property _obj_UnfilledSp_Top As zkTEClassLib.TSConstants.Layout.MarginSize.Id
+    Public ReadOnly Property _obj_UnfilledSp_Top As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id
         Get
             ' The properties are read-only and reuse the TSPageSettingFileData field names
             ' with a leading underscore. SetProperty is the only way to change them.
@@ -47,38 +47,38 @@ Public Class TSPageSetting_CurrentPattern
         End Get
     End Property
     ''' <summary>余白(下)</summary>
-    Public ReadOnly Property _obj_UnfilledSp_bottom As zkTEClassLib.TSConstants.Layout.MarginSize.Id
+    Public ReadOnly Property _obj_UnfilledSp_bottom As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id
         Get
             Return _paperMarginBottom
         End Get
     End Property
     ''' <summary>余白(左)</summary>
-    Public ReadOnly Property _obj_UnfilledSp_Left As zkTEClassLib.TSConstants.Layout.MarginSize.Id
+    Public ReadOnly Property _obj_UnfilledSp_Left As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id
         Get
             Return _paperMarginLeft
         End Get
     End Property
     ''' <summary>余白(右)</summary>
-    Public ReadOnly Property _obj_UnfilledSp_Right As zkTEClassLib.TSConstants.Layout.MarginSize.Id
+    Public ReadOnly Property _obj_UnfilledSp_Right As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id
         Get
             Return _paperMarginRight
         End Get
     End Property
     ''' <summary>フォント</summary>
-    Public ReadOnly Property _obj_Font As zkTEClassLib.TSConstants.Layout.FontSize.Id
+    Public ReadOnly Property _obj_Font As fenrorex.telmeRa.TSConstants.Layout.FontSize.Id
         Get
             Return _fontSize
         End Get
     End Property
     ''' <summary>行間</summary>
-    Public ReadOnly Property _obj_LineSp As zkTEClassLib.TSConstants.Layout.LineSpace.Id
+    Public ReadOnly Property _obj_LineSp As fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id
         Get
             ' _obj_LineSp is backed by _paperGyoukan, the second SetProperty argument.
             Return _paperGyoukan
         End Get
     End Property
     ''' <summary>用紙サイズ</summary>
-    Public ReadOnly Property _obj_PageSize As zkTEClassLib.TSConstants.Layout.PaperSize.Id
+    Public ReadOnly Property _obj_PageSize As fenrorex.telmeRa.TSConstants.Layout.PaperSize.Id
         Get
             Return _paperSize
         End Get

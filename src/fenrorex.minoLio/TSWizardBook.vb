@@ -161,12 +161,12 @@ Public Class TSWizardBook
         ' The book is checked before the purpose, so the teacher sees only one warning at a time.
         ' Each failed check returns False.
         If _frm._uctlBook.BookIsSelected = False Then
-            zkTEClassLib.MsgBox.MsgBoxWrn("書籍が選択されていません。")
+            fenrorex.telmeRa.MsgBox.MsgBoxWrn("書籍が選択されていません。")
             Return False
         End If
 
         If _frm._uctlBook.ObjectIsSelected = False Then
-            zkTEClassLib.MsgBox.MsgBoxWrn("目的が選択されていません。")
+            fenrorex.telmeRa.MsgBox.MsgBoxWrn("目的が選択されていません。")
             Return False
         End If
 

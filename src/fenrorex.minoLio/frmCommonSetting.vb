@@ -223,7 +223,7 @@ Public Class frmCommonSetting
 
         _TSCommonSetting = TSCommonSetting.GetInstance
 
-        _TSCommonSetting.ReadCondition(CType(mode, zkTEClassLib.TSConstants.CommonSettingFilePathType))
+        _TSCommonSetting.ReadCondition(CType(mode, fenrorex.telmeRa.TSConstants.CommonSettingFilePathType))
 
         ' If ReadCondition produced no XML, default XML data is created so the _obj_ fields can be
         ' read.

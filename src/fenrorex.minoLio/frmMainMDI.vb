@@ -1007,7 +1007,7 @@ Public Class frmMainMDI
     ''' <remarks></remarks>
     Private WithEvents _wizard As frmWizard
 
-    Public Sub ShowWizard(Optional ByVal optTab As zkTEClassLib.TSConstants.wizardTabIndex = TSConstants.wizardTabIndex.目的選択タブ)
+    Public Sub ShowWizard(Optional ByVal optTab As fenrorex.telmeRa.TSConstants.wizardTabIndex = TSConstants.wizardTabIndex.目的選択タブ)
         'メニュー設定
         ChangeMenuEnabled(Status.wizard)
         _wizard.JumpTab = optTab
@@ -1247,7 +1247,7 @@ Public Class frmMainMDI
         ' Only the first character of the program path is used as the drive. A CD-ROM drive counts
         ' as not installed, and every other type as installed.
         Dim di As New System.IO.DriveInfo(f_or_r)
-        Dim driveType As zkTEClassLib.TSConstants.runMode
+        Dim driveType As fenrorex.telmeRa.TSConstants.runMode
         Select Case di.DriveType
             Case IO.DriveType.CDRom
                 driveType = TSConstants.runMode.未インストール

@@ -88,7 +88,7 @@ Public Class frmOutputDialog
     Private _setsumonData() As DataTable
     Private _pageSetting() As TSPageSetting_CurrentPattern
     Private _selectedIndex As Integer
-    Private _subjectId As zkTEClassLib.TSConstants.Subject.Id
+    Private _subjectId As fenrorex.telmeRa.TSConstants.Subject.Id
     Private _className() As String
     ''' <summary>
     ''' Created in ProcNoWordProcesserPrint and read by PrintDocument1_PrintPage.
@@ -877,7 +877,7 @@ Public Class frmOutputDialog
 
             Dim fontsize As Integer
             Dim linesp As Single
-            Dim font As zkTEClassLib.TSConstants.Layout.FontSize.Id
+            Dim font As fenrorex.telmeRa.TSConstants.Layout.FontSize.Id
             If classNo = 0 Then
                 fontsize = TSCommon.GetFontSize(_pageSetting(1)._obj_Font)
                 linesp = TSCommon.GetLineSpacePixcel(_pageSetting(1)._obj_LineSp)
@@ -895,7 +895,7 @@ Public Class frmOutputDialog
             Dim kana_nameClass As String = setting2._obj_NameClass
             _subjectId = setting.科目
             Dim problemcolor As Color
-            If setting2._obj_AnswerColor = zkTEClassLib.TSConstants.AnswerColor.RED Then
+            If setting2._obj_AnswerColor = fenrorex.telmeRa.TSConstants.AnswerColor.RED Then
                 problemcolor = Color.Red
             Else
                 problemcolor = Color.Black
@@ -1101,7 +1101,7 @@ Public Class frmOutputDialog
                                     ' Answer mode repeats the question text and puts the answer
                                     ' right-aligned below it. Otherwise only the number and the
                                     ' answer are listed, left-aligned.
-                                    If setting2._obj_ProblemAnswer = zkTEClassLib.TSConstants.ProblemAnswer.Answer Then
+                                    If setting2._obj_ProblemAnswer = fenrorex.telmeRa.TSConstants.ProblemAnswer.Answer Then
                                         If Me._subjectId = TSConstants.Subject.Id.KOKUGO Then
                                             buffer = "　問" & ConvertToKanjiNum(mondaiRow("小問番号")).PadRight(3, "　"c) & "　" & mondaiRow("表示用問題文") & tanango_bango
                                             buffer = Replace(buffer, vbCrLf, vbLf)
@@ -1196,23 +1196,23 @@ Public Class frmOutputDialog
                 If Me._subjectId = TSConstants.Subject.Id.KOKUGO Then
 
                     Select Case font
-                        Case zkTEClassLib.TSConstants.Layout.FontSize.Id.BIG
+                        Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.BIG
                             ' These are pixels. ProcNoWordProcesser looks for them in the RTF as
                             ' these values times 15, the twips at 96 DPI (see GetFontSize).
                             .SelectionHangingIndent = 60
-                        Case zkTEClassLib.TSConstants.Layout.FontSize.Id.NORMAL
+                        Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.NORMAL
                             .SelectionHangingIndent = 50
-                        Case zkTEClassLib.TSConstants.Layout.FontSize.Id.SMALL
+                        Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.SMALL
                             .SelectionHangingIndent = 40
                     End Select
 
                 Else
                     Select Case font
-                        Case zkTEClassLib.TSConstants.Layout.FontSize.Id.BIG
+                        Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.BIG
                             .SelectionHangingIndent = 30
-                        Case zkTEClassLib.TSConstants.Layout.FontSize.Id.NORMAL
+                        Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.NORMAL
                             .SelectionHangingIndent = 25
-                        Case zkTEClassLib.TSConstants.Layout.FontSize.Id.SMALL
+                        Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.SMALL
                             .SelectionHangingIndent = 20
                     End Select
                 End If
@@ -1238,7 +1238,7 @@ Public Class frmOutputDialog
 
             Dim fontsize As Integer
             Dim linesp As Single
-            Dim font As zkTEClassLib.TSConstants.Layout.FontSize.Id
+            Dim font As fenrorex.telmeRa.TSConstants.Layout.FontSize.Id
             If classNo = 0 Then
                 fontsize = TSCommon.GetFontSize(_pageSetting(1)._obj_Font)
                 linesp = TSCommon.GetLineSpacePixcel(_pageSetting(1)._obj_LineSp)
@@ -1256,7 +1256,7 @@ Public Class frmOutputDialog
             Dim kana_nameClass As String = setting2._obj_NameClass
             _subjectId = setting.科目
             Dim problemcolor As Color
-            If setting2._obj_AnswerColor = zkTEClassLib.TSConstants.AnswerColor.RED Then
+            If setting2._obj_AnswerColor = fenrorex.telmeRa.TSConstants.AnswerColor.RED Then
                 problemcolor = Color.Red
             Else
                 problemcolor = Color.Black
@@ -1423,7 +1423,7 @@ Public Class frmOutputDialog
 
         Dim ts As TSCommonSetting = TSCommonSetting.GetInstance
         Dim wordApplication As String
-        If ts._obj_WordProcessor = zkTEClassLib.TSConstants.wordProcessorType.MicroSoft Then
+        If ts._obj_WordProcessor = fenrorex.telmeRa.TSConstants.wordProcessorType.MicroSoft Then
             wordApplication = CStr(TSCommon.WordApplicasionPath("Word.Application"))
         Else
             wordApplication = CStr(TSCommon.WordApplicasionPath("JXW.Application"))
@@ -1441,7 +1441,7 @@ Public Class frmOutputDialog
         Try
 
             Dim tsc As TSSysCondition = TSSysCondition.GetInstance
-            If tsc.インストール状況 <> zkTEClassLib.TSConstants.runMode.SASIKAE_ON Then
+            If tsc.インストール状況 <> fenrorex.telmeRa.TSConstants.runMode.SASIKAE_ON Then
                 Return
             End If
 
@@ -1547,101 +1547,101 @@ Public Class frmOutputDialog
 
     '--------- ワープロを用いないときの為の設定値 発起のプログラムを参照
 
-    Private Function GetFontSize(ByVal classNo As Integer, ByVal subjectId As zkTEClassLib.TSConstants.Subject.Id) As Integer
+    Private Function GetFontSize(ByVal classNo As Integer, ByVal subjectId As fenrorex.telmeRa.TSConstants.Subject.Id) As Integer
         ' The result is used as an indent in twips, not as a font size. Each value is the
         ' SelectionHangingIndent in pixels set at the end of CreateRichTextBox, times 15 (the
         ' twips per pixel at 96 DPI). For example, NORMAL outside KOKUGO is 25 × 15 = 375, and BIG
         ' in KOKUGO is 60 × 15 = 900. ProcNoWordProcesser finds paragraphs by this number, so both
         ' tables have to change together.
-        Dim font As zkTEClassLib.TSConstants.Layout.FontSize.Id = _pageSetting(classNo)._obj_Font
+        Dim font As fenrorex.telmeRa.TSConstants.Layout.FontSize.Id = _pageSetting(classNo)._obj_Font
         Dim ret As Integer
         If subjectId = TSConstants.Subject.Id.KOKUGO Then
             Select Case font
-                Case zkTEClassLib.TSConstants.Layout.FontSize.Id.BIG
+                Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.BIG
                     ret = 900
-                Case zkTEClassLib.TSConstants.Layout.FontSize.Id.NORMAL
+                Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.NORMAL
                     ret = 750
-                Case zkTEClassLib.TSConstants.Layout.FontSize.Id.SMALL
+                Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.SMALL
                     ret = 600
             End Select
         Else
             Select Case font
-                Case zkTEClassLib.TSConstants.Layout.FontSize.Id.BIG
+                Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.BIG
                     ret = 450
-                Case zkTEClassLib.TSConstants.Layout.FontSize.Id.NORMAL
+                Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.NORMAL
                     ret = 375
-                Case zkTEClassLib.TSConstants.Layout.FontSize.Id.SMALL
+                Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.SMALL
                     ret = 300
             End Select
         End If
         Return ret
     End Function
 
-    Private Function GetLineSpace(ByVal classNo As Integer, ByVal subjectId As zkTEClassLib.TSConstants.Subject.Id) As Integer
+    Private Function GetLineSpace(ByVal classNo As Integer, ByVal subjectId As fenrorex.telmeRa.TSConstants.Subject.Id) As Integer
         ' Values are RTF \sl amounts in twips, and the minus sign makes the spacing exact rather
         ' than at-least. For example, NORMAL font with NORMAL spacing outside KOKUGO gives -242,
         ' exactly 242 twips or 12.1 pt per line. A font or spacing id not listed leaves 0, and
         ' \sl0 means automatic spacing.
-        Dim lineSp As zkTEClassLib.TSConstants.Layout.LineSpace.Id = _pageSetting(classNo)._obj_LineSp
-        Dim font As zkTEClassLib.TSConstants.Layout.FontSize.Id = _pageSetting(classNo)._obj_Font
+        Dim lineSp As fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id = _pageSetting(classNo)._obj_LineSp
+        Dim font As fenrorex.telmeRa.TSConstants.Layout.FontSize.Id = _pageSetting(classNo)._obj_Font
         Dim ret As Integer
         If subjectId = TSConstants.Subject.Id.KOKUGO Then
             Select Case font
-                Case zkTEClassLib.TSConstants.Layout.FontSize.Id.SMALL
+                Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.SMALL
                     Select Case lineSp
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.SMALL
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.SMALL
                             ret = -168
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.NORMAL
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.NORMAL
                             ret = -202
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.BIG
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.BIG
                             ret = -235
                     End Select
-                Case zkTEClassLib.TSConstants.Layout.FontSize.Id.NORMAL
+                Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.NORMAL
                     Select Case lineSp
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.SMALL
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.SMALL
                             ret = -210
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.NORMAL
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.NORMAL
                             ret = -252
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.BIG
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.BIG
                             ret = -294
                     End Select
-                Case zkTEClassLib.TSConstants.Layout.FontSize.Id.BIG
+                Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.BIG
                     Select Case lineSp
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.SMALL
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.SMALL
                             ret = -252
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.NORMAL
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.NORMAL
                             ret = -302
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.BIG
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.BIG
                             ret = -353
                     End Select
             End Select
         Else
             Select Case font
-                Case zkTEClassLib.TSConstants.Layout.FontSize.Id.SMALL
+                Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.SMALL
                     Select Case lineSp
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.SMALL
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.SMALL
                             ret = -162
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.NORMAL
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.NORMAL
                             ret = -194
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.BIG
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.BIG
                             ret = -226
                     End Select
-                Case zkTEClassLib.TSConstants.Layout.FontSize.Id.NORMAL
+                Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.NORMAL
                     Select Case lineSp
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.SMALL
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.SMALL
                             ret = -202
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.NORMAL
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.NORMAL
                             ret = -242
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.BIG
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.BIG
                             ret = -283
                     End Select
-                Case zkTEClassLib.TSConstants.Layout.FontSize.Id.BIG
+                Case fenrorex.telmeRa.TSConstants.Layout.FontSize.Id.BIG
                     Select Case lineSp
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.SMALL
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.SMALL
                             ret = -242
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.NORMAL
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.NORMAL
                             ret = -291
-                        Case zkTEClassLib.TSConstants.Layout.LineSpace.Id.BIG
+                        Case fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id.BIG
                             ret = -339
                     End Select
             End Select
@@ -1653,25 +1653,25 @@ Public Class frmOutputDialog
     ''' Returns hundredths of an inch for PrintDocument margins. For example, BIG gives 40 for top
     ''' or left and 80 for right or bottom. An id that is not listed returns 0.
     ''' </summary>
-    Private Function GetMarginSize(ByVal isRghtOrBtm As Boolean, ByVal paperMargin As zkTEClassLib.TSConstants.Layout.MarginSize.Id) As Integer
-        Dim margin As zkTEClassLib.TSConstants.Layout.MarginSize.Id = paperMargin
+    Private Function GetMarginSize(ByVal isRghtOrBtm As Boolean, ByVal paperMargin As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id) As Integer
+        Dim margin As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id = paperMargin
         Dim ret As Integer
         If isRghtOrBtm Then
             Select Case margin
-                Case zkTEClassLib.TSConstants.Layout.MarginSize.Id.BIG
+                Case fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id.BIG
                     ret = 80
-                Case zkTEClassLib.TSConstants.Layout.MarginSize.Id.NORMAL
+                Case fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id.NORMAL
                     ret = 60
-                Case zkTEClassLib.TSConstants.Layout.MarginSize.Id.SMALL
+                Case fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id.SMALL
                     ret = 40
             End Select
         Else
             Select Case margin
-                Case zkTEClassLib.TSConstants.Layout.MarginSize.Id.BIG
+                Case fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id.BIG
                     ret = 40
-                Case zkTEClassLib.TSConstants.Layout.MarginSize.Id.NORMAL
+                Case fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id.NORMAL
                     ret = 20
-                Case zkTEClassLib.TSConstants.Layout.MarginSize.Id.SMALL
+                Case fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id.SMALL
                     ret = 1
             End Select
         End If

@@ -221,7 +221,7 @@ Public Class frmVolumeDetail
     Private _subConditionData As subCondition
     Private _tsMiniTest As TSMiniTestFiles
     Private _ret As Boolean
-    Private _frmMode As zkTEClassLib.TSConstants.conditionVolumeMode
+    Private _frmMode As fenrorex.telmeRa.TSConstants.conditionVolumeMode
 
     Public Sub New()
         'デフォルト設定
@@ -230,10 +230,10 @@ Public Class frmVolumeDetail
 
         ' InitializeComponent() 呼び出しの後で初期化を追加します。
 
-        _frmMode = zkTEClassLib.TSConstants.conditionVolumeMode.編集
+        _frmMode = fenrorex.telmeRa.TSConstants.conditionVolumeMode.編集
     End Sub
 
-    Public Sub New(ByVal frmmode As zkTEClassLib.TSConstants.conditionVolumeMode)
+    Public Sub New(ByVal frmmode As fenrorex.telmeRa.TSConstants.conditionVolumeMode)
         ' この呼び出しは、Windows フォーム デザイナで必要です。
         InitializeComponent()
 
@@ -336,7 +336,7 @@ Public Class frmVolumeDetail
 
         sender.Text = condition.Name
         sender.Visible = True
-        If (_frmMode = zkTEClassLib.TSConstants.conditionVolumeMode.参照) AndAlso _
+        If (_frmMode = fenrorex.telmeRa.TSConstants.conditionVolumeMode.参照) AndAlso _
           (condition.IsDispCondition) Then
             sender.Visible = False
         End If
@@ -685,8 +685,8 @@ Public Class frmVolumeDetail
             '行数を設定する
             .RowCount = 0
             .SelectionStyle = FarPoint.Win.Spread.SelectionStyles.SelectionColors
-            .SelectionBackColor = zkTEClassLib.TSConstants.ListSelectionBackColor
-            .SelectionForeColor = zkTEClassLib.TSConstants.ListSelectionForeColor
+            .SelectionBackColor = fenrorex.telmeRa.TSConstants.ListSelectionBackColor
+            .SelectionForeColor = fenrorex.telmeRa.TSConstants.ListSelectionForeColor
 
             'ヘッダーを表示しない
             .ColumnHeader.Visible = False

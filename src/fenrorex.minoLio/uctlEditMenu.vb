@@ -166,7 +166,7 @@ Public Class uctlEditMenu
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
 
         ' Only OK raises DeleteEvent; any other result leaves the menu open and nothing deleted.
-        Select Case zkTEClassLib.MsgBox.MsgBoxOKCancel("選択した問題を削除します。" & vbCrLf & "よろしいですか？")
+        Select Case fenrorex.telmeRa.MsgBox.MsgBoxOKCancel("選択した問題を削除します。" & vbCrLf & "よろしいですか？")
             Case Windows.Forms.DialogResult.OK
                 RaiseEvent DeleteEvent()
                 Me.Visible = False

@@ -4,7 +4,6 @@ Imports fenrorex.telmeRa
 Imports System.Windows.Forms
 Imports System.Drawing.Printing
 Imports fenrorex.telmeRa.TSConstants
-Imports zkTEClassLib
 Imports fenrorex.minoLio.TSUtil
 Imports fenrorex.minoLio.TSMiniTestDataControler
 Imports fenrorex.minoLio.TSWordDataControler
@@ -282,7 +281,7 @@ Partial Public Class uctlEditor
     Private _paperMarginBottom As Integer
     Private _paperMarginLeft As Integer
     Private _paperMarginRight As Integer
-    Private _paperSize As zkTEClassLib.TSConstants.Layout.PaperSize.Id
+    Private _paperSize As fenrorex.telmeRa.TSConstants.Layout.PaperSize.Id
     Private _paperHeight As Integer
     Private _paperWidth As Integer
 
@@ -291,13 +290,13 @@ Partial Public Class uctlEditor
     ''' These hold layout Id types rather than the plain Integer and Double used by the base
     ''' settings above, so the two sets differ in type as well as in value.
     ''' </summary>
-    Private _fontSize_1P As zkTEClassLib.TSConstants.Layout.FontSize.Id
-    Private _paperGyoukan_1P As zkTEClassLib.TSConstants.Layout.LineSpace.Id
-    Private _paperMarginTop_1P As zkTEClassLib.TSConstants.Layout.MarginSize.Id
-    Private _paperMarginBottom_1P As zkTEClassLib.TSConstants.Layout.MarginSize.Id
-    Private _paperMarginLeft_1P As zkTEClassLib.TSConstants.Layout.MarginSize.Id
-    Private _paperMarginRight_1P As zkTEClassLib.TSConstants.Layout.MarginSize.Id
-    Private _paperSize_1P As zkTEClassLib.TSConstants.Layout.PaperSize.Id
+    Private _fontSize_1P As fenrorex.telmeRa.TSConstants.Layout.FontSize.Id
+    Private _paperGyoukan_1P As fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id
+    Private _paperMarginTop_1P As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id
+    Private _paperMarginBottom_1P As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id
+    Private _paperMarginLeft_1P As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id
+    Private _paperMarginRight_1P As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id
+    Private _paperSize_1P As fenrorex.telmeRa.TSConstants.Layout.PaperSize.Id
     Private _paperHeight_1P As Integer
     Private _paperWidth_1P As Integer
 #End Region
@@ -309,13 +308,13 @@ Partial Public Class uctlEditor
     ''' Kept apart from the _1P set so the zoomed layout and the one-page layout can each be held
     ''' without overwriting the other.
     ''' </summary>
-    Private _fontSize_Zoom As zkTEClassLib.TSConstants.Layout.FontSize.Id
-    Private _paperGyoukan_Zoom As zkTEClassLib.TSConstants.Layout.LineSpace.Id
-    Private _paperMarginTop_Zoom As zkTEClassLib.TSConstants.Layout.MarginSize.Id
-    Private _paperMarginBottom_Zoom As zkTEClassLib.TSConstants.Layout.MarginSize.Id
-    Private _paperMarginLeft_Zoom As zkTEClassLib.TSConstants.Layout.MarginSize.Id
-    Private _paperMarginRight_Zoom As zkTEClassLib.TSConstants.Layout.MarginSize.Id
-    Private _paperSize_Zoom As zkTEClassLib.TSConstants.Layout.PaperSize.Id
+    Private _fontSize_Zoom As fenrorex.telmeRa.TSConstants.Layout.FontSize.Id
+    Private _paperGyoukan_Zoom As fenrorex.telmeRa.TSConstants.Layout.LineSpace.Id
+    Private _paperMarginTop_Zoom As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id
+    Private _paperMarginBottom_Zoom As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id
+    Private _paperMarginLeft_Zoom As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id
+    Private _paperMarginRight_Zoom As fenrorex.telmeRa.TSConstants.Layout.MarginSize.Id
+    Private _paperSize_Zoom As fenrorex.telmeRa.TSConstants.Layout.PaperSize.Id
     Private _paperHeight_Zoom As Integer
     Private _paperWidth_Zoom As Integer
 #End Region

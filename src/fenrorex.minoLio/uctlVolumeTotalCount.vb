@@ -2,7 +2,7 @@ Public Class uctlVolumeTotalCount
 
     Private _maxnum As Decimal
 
-    Private _mode As zkTEClassLib.TSConstants.wizardStep
+    Private _mode As fenrorex.telmeRa.TSConstants.wizardStep
 
     ''' <summary>
     ''' These private events only route the Mode and DataSource setters to their handlers in this
@@ -57,11 +57,11 @@ Public Class uctlVolumeTotalCount
             End Try
         End Set
     End Property
-    Public Property Mode() As zkTEClassLib.TSConstants.wizardStep
+    Public Property Mode() As fenrorex.telmeRa.TSConstants.wizardStep
         Get
             Return Me._mode
         End Get
-        Set(ByVal value As zkTEClassLib.TSConstants.wizardStep)
+        Set(ByVal value As fenrorex.telmeRa.TSConstants.wizardStep)
             Me._mode = value
             RaiseEvent mode_Changed(Me, New EventArgs)
         End Set
@@ -87,7 +87,7 @@ Public Class uctlVolumeTotalCount
 
         ' Going through the property raises mode_Changed, so the button visibility for step3 is
         ' applied right after the controls exist.
-        Me.Mode = zkTEClassLib.TSConstants.wizardStep.step3
+        Me.Mode = fenrorex.telmeRa.TSConstants.wizardStep.step3
 
     End Sub
 
@@ -104,7 +104,7 @@ Public Class uctlVolumeTotalCount
         InitializeComponent()
         Me._maxnum = maxmum
         Me.txtNum.Maximum = Me._maxnum
-        Me.Mode = zkTEClassLib.TSConstants.wizardStep.step3
+        Me.Mode = fenrorex.telmeRa.TSConstants.wizardStep.step3
     End Sub
 
     ''' -----------------------------------------------------------------------------
@@ -116,7 +116,7 @@ Public Class uctlVolumeTotalCount
     ''' <remarks>
     ''' </remarks>
     ''' -----------------------------------------------------------------------------
-    Public Sub New(ByVal maxmum As Decimal, ByVal mode As zkTEClassLib.TSConstants.wizardStep)
+    Public Sub New(ByVal maxmum As Decimal, ByVal mode As fenrorex.telmeRa.TSConstants.wizardStep)
         InitializeComponent()
         Me._maxnum = maxmum
         Me.txtNum.Maximum = Me._maxnum
@@ -134,7 +134,7 @@ Public Class uctlVolumeTotalCount
     ''' -----------------------------------------------------------------------------
     Private Sub btnDetail_Click(sender As Object, e As EventArgs) Handles btnDetail.Click
         ' 条件を絞り込むボタン押下時詳細設定（絞込み条件）を選択しているか？
-        Dim f As New frmVolumeDetail(zkTEClassLib.TSConstants.conditionVolumeMode.TestVolume)
+        Dim f As New frmVolumeDetail(fenrorex.telmeRa.TSConstants.conditionVolumeMode.TestVolume)
         ' Listeners hear of a change only when the dialog returns True; closing it any other way
         ' raises nothing.
         If f.ShowForm = True Then
@@ -182,7 +182,7 @@ Public Class uctlVolumeTotalCount
 
             ' Long-sentence types count questions from the preview singleton rather than from the
             ' table rows, and take their cap from the settings.
-            If TSCommon.purposeType = zkTEClassLib.TSConstants.TestType.Id.Longsentence OrElse TSCommon.purposeType = zkTEClassLib.TSConstants.TestType.Id.LongSentenceFilling Then
+            If TSCommon.purposeType = fenrorex.telmeRa.TSConstants.TestType.Id.Longsentence OrElse TSCommon.purposeType = fenrorex.telmeRa.TSConstants.TestType.Id.LongSentenceFilling Then
                 Dim hug As LongSentenceFillingPreviwe = LongSentenceFillingPreviwe.GetInstance
                 len = hug.getQuestionCount()
                 MaximumNum = CInt(My.Settings.long_sentence_max_question)
@@ -239,19 +239,19 @@ Public Class uctlVolumeTotalCount
     Private Sub mode_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.mode_Changed
         ' Only step3 shows the button; every other step, including values not listed, hides it.
         Select Case Me.Mode
-            Case zkTEClassLib.TSConstants.wizardStep.step1
+            Case fenrorex.telmeRa.TSConstants.wizardStep.step1
 
                 ' 条件を絞り込むボタンを非表示にする
                 btnDetail.Visible = False
                 Exit Select
-            Case zkTEClassLib.TSConstants.wizardStep.step3
+            Case fenrorex.telmeRa.TSConstants.wizardStep.step3
 
                 ' 条件を絞り込むボタンを表示する
                 btnDetail.Visible = True
                 Exit Select
-            Case zkTEClassLib.TSConstants.wizardStep.step2, _
-                 zkTEClassLib.TSConstants.wizardStep.step4, _
-                 zkTEClassLib.TSConstants.wizardStep.step5
+            Case fenrorex.telmeRa.TSConstants.wizardStep.step2, _
+                 fenrorex.telmeRa.TSConstants.wizardStep.step4, _
+                 fenrorex.telmeRa.TSConstants.wizardStep.step5
 
                 btnDetail.Visible = False
                 Exit Select

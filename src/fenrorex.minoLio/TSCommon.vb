@@ -762,7 +762,7 @@ System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpszShortPath As Sys
 
         ' Overwrites any existing file. Characters that Shift_JIS cannot encode are written as
         ' "?".
-        Dim sr As New System.IO.StreamWriter(saveName, False, enc)
+        Dim sw As New System.IO.StreamWriter(saveName, False, enc)
 
         'フィールドの数を取得
         Dim colCount As Integer = dt.Columns.Count
@@ -791,14 +791,14 @@ System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpszShortPath As Sys
                 End If
                 field = """" + field + """"
             End If
-            sr.Write(field)
+            sw.Write(field)
             '最後の列でないときは、カンマを書き込む
             If lastColIndex > i Then
-                sr.Write(","c)
+                sw.Write(","c)
             End If
         Next
         ' Every line, including the last, ends with CRLF.
-        sr.Write(vbCrLf)
+        sw.Write(vbCrLf)
 
         'レコードを書き込む
         Dim rec As String
@@ -821,16 +821,16 @@ System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpszShortPath As Sys
                     End If
                     rec = """" + rec + """"
                 End If
-                sr.Write(rec)
+                sw.Write(rec)
                 '最後の列でないときは、カンマを書き込む
                 If lastColIndex > i Then
-                    sr.Write(","c)
+                    sw.Write(","c)
                 End If
             Next
-            sr.Write(vbCrLf)
+            sw.Write(vbCrLf)
         Next
         'StreamWriterを閉じる
-        sr.Close()
+        sw.Close()
 
     End Sub
 

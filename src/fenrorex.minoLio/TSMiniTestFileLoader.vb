@@ -205,11 +205,11 @@ Public Class TSMiniTestFileLoader
 
                 Catch ex As Exception               'SQLで行内の"が混在するCSVが読み込めなかった場合にExcel版を読み込む対応
                     Try
-                        Dim ots As TSConditionData = TSConditionData.GetInstance()
+                        Dim conditionData As TSConditionData = TSConditionData.GetInstance()
                         ' The fallback path comes from the TSConditionData singleton's current
                         ' book settings, not from _mondaiRootPath. The two differ if this
                         ' loader was built for another book.
-                        Dim bookPath As String = TSCommon.QuestionFolderPath(ots.書籍インストール状況, ots.科目, ots.書籍コード, ots.書籍バージョン, TestType.Id.M)
+                        Dim bookPath As String = TSCommon.QuestionFolderPath(conditionData.書籍インストール状況, conditionData.科目, conditionData.書籍コード, conditionData.書籍バージョン, TestType.Id.M)
                         '読み込み！！
                         Dim CSVData As DataTable = TSCommon.ReadCSV(bookPath, dataName)
                         CSVData.DefaultView.RowFilter = String.Empty

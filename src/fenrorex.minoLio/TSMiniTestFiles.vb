@@ -1091,8 +1091,8 @@ Public Class TSMiniTestFiles
                     Dim usedHistory As BitArray
                     ' The controller is shared. Setting subject, book and version here changes
                     ' what any other user of it sees.
-                    Dim jTSUhCtrl As TSUseHistoryCtrl = TSUseHistoryCtrl.GetInstance
-                    With jTSUhCtrl
+                    Dim useHistoryCtrl As TSUseHistoryCtrl = TSUseHistoryCtrl.GetInstance
+                    With useHistoryCtrl
                         .SubjectId = CStr(_subjectId) '教科
                         .BookCd = _bookCd '書籍コード
                         .BookVersion = _bookVersion '書籍ﾊﾞｰｼﾞｮﾝ

@@ -1307,27 +1307,27 @@ Public Class frmMainMDI
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function CheckEditorAlive() As Boolean
-        Dim frmNomal As Boolean = False
-        Dim frmVirtical As Boolean = False
+        Dim editorAlive As Boolean = False
+        Dim editorVirticalAlive As Boolean = False
 
         If _editor Is Nothing Then
-            frmNomal = False
+            editorAlive = False
         ElseIf _editor.IsDisposed = True Then
-            frmNomal = False
+            editorAlive = False
         Else
-            frmNomal = True
+            editorAlive = True
         End If
 
         If _editorVirtical Is Nothing Then
-            frmVirtical = False
+            editorVirticalAlive = False
         ElseIf _editorVirtical.IsDisposed = True Then
-            frmVirtical = False
+            editorVirticalAlive = False
         Else
-            frmVirtical = True
+            editorVirticalAlive = True
         End If
 
         ' True when either editor exists and is not disposed.
-        If frmNomal Or frmVirtical Then
+        If editorAlive Or editorVirticalAlive Then
             Return True
         End If
 

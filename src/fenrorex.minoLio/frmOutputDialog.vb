@@ -676,11 +676,11 @@ Public Class frmOutputDialog
         ' Drives Ichitaro through IchitaroLib. Unlike ProcWord, failures here are shown but not
         ' rethrown, so btnOK_Click carries on with the next pattern and still tries to open
         ' outputPath.
-        Dim juctaro As New IchitaroLib
-        juctaro.Visible = False
+        Dim ichitaro As New IchitaroLib
+        ichitaro.Visible = False
         System.Windows.Forms.Application.DoEvents()
         Try
-            juctaro.Open(tempPath)
+            ichitaro.Open(tempPath)
 
             'テストの属性を変えて用紙サイズ設定
             Dim tssetting As TSConditionData = TSConditionData.GetInstance
@@ -718,41 +718,41 @@ Public Class frmOutputDialog
 
             End If
 
-            juctaro.DocumentStylePaper(paper_type)
-            juctaro.SetDocumentStyle()
-            juctaro.DocumentStylePage(IchitaroLib.PageNumberPosition.None, 0, IchitaroLib.MarginUnit.mm)
-            juctaro.SetDocumentStyle()
+            ichitaro.DocumentStylePaper(paper_type)
+            ichitaro.SetDocumentStyle()
+            ichitaro.DocumentStylePage(IchitaroLib.PageNumberPosition.None, 0, IchitaroLib.MarginUnit.mm)
+            ichitaro.SetDocumentStyle()
 
             ' All four margins take the _obj_UnfilledSp_Top setting, converted to millimetres.
-            juctaro.DocumentStyleMargin(TSCommon.GetMarginMillimeter(_pageSetting(classNo)._obj_UnfilledSp_Top), TSCommon.GetMarginMillimeter(_pageSetting(classNo)._obj_UnfilledSp_Top), TSCommon.GetMarginMillimeter(_pageSetting(classNo)._obj_UnfilledSp_Top), TSCommon.GetMarginMillimeter(_pageSetting(classNo)._obj_UnfilledSp_Top), IchitaroLib.MarginUnit.mm)
+            ichitaro.DocumentStyleMargin(TSCommon.GetMarginMillimeter(_pageSetting(classNo)._obj_UnfilledSp_Top), TSCommon.GetMarginMillimeter(_pageSetting(classNo)._obj_UnfilledSp_Top), TSCommon.GetMarginMillimeter(_pageSetting(classNo)._obj_UnfilledSp_Top), TSCommon.GetMarginMillimeter(_pageSetting(classNo)._obj_UnfilledSp_Top), IchitaroLib.MarginUnit.mm)
 
-            juctaro.SetDocumentStyle()
+            ichitaro.SetDocumentStyle()
 
             ' B4_double splits the sheet into two columns, and CreateRichTextBox inserts a form
             ' feed only at every second break to match.
             If _pageSetting(classNo)._obj_PageSize = TSConstants.Layout.PaperSize.Id.B4_double Then
-                juctaro.Columns(2)
+                ichitaro.Columns(2)
             End If
 
-            juctaro.SelectAll(IchitaroLib.SelectionUnit.All)
+            ichitaro.SelectAll(IchitaroLib.SelectionUnit.All)
 
             '文字間隔
-            juctaro.CharacterSpace(IchitaroLib.RunMode.Run, 0, IchitaroLib.MarginUnit.mm)
+            ichitaro.CharacterSpace(IchitaroLib.RunMode.Run, 0, IchitaroLib.MarginUnit.mm)
             '行間隔
             lineSpace = 0.3528 * TSCommon.GetFontSize(_pageSetting(classNo)._obj_Font) * TSCommon.GetLineSpacePixcel(_pageSetting(classNo)._obj_LineSp) * 1.3
             ' 0.3528 mm is one point (25.4 / 72). For example, font size 10 with a line factor of
             ' 1.5 gives 0.3528 × 10 × 1.5 × 1.3 ≈ 6.88 mm per line.
-            juctaro.LineSpacing(IchitaroLib.LineSpacingType.mm, lineSpace, IchitaroLib.SettingBasis.one)
-            juctaro.CancelSelectRange()
+            ichitaro.LineSpacing(IchitaroLib.LineSpacingType.mm, lineSpace, IchitaroLib.SettingBasis.one)
+            ichitaro.CancelSelectRange()
 
             If _mode = mode.print Then
                 Dim wrapFilename As String = Replace(tempPath, ".rtf", ".jtd")
                 ' Print mode saves a .jtd copy beside the temporary RTF, prints it and deletes the
                 ' copy.
-                juctaro.SaveAs(wrapFilename, "", "", "", IchitaroLib.FileType.TaroV8, IchitaroLib.TextCodeSet.ShiftJis, True, False, 1)
-                juctaro.PrintDocument()
-                juctaro.Close(IchitaroLib.SaveChanges.NotSave)
-                juctaro.Quit()
+                ichitaro.SaveAs(wrapFilename, "", "", "", IchitaroLib.FileType.TaroV8, IchitaroLib.TextCodeSet.ShiftJis, True, False, 1)
+                ichitaro.PrintDocument()
+                ichitaro.Close(IchitaroLib.SaveChanges.NotSave)
+                ichitaro.Quit()
                 Try
                     If File.Exists(wrapFilename) = True Then
                         File.Delete(wrapFilename)
@@ -763,9 +763,9 @@ Public Class frmOutputDialog
                 Exit Sub
             End If
 
-            juctaro.SaveAs(outputPath, "", "", "", IchitaroLib.FileType.TaroV8, IchitaroLib.TextCodeSet.ShiftJis, True, False, 1)
-            juctaro.Close(IchitaroLib.SaveChanges.NotSave)
-            juctaro.Quit()
+            ichitaro.SaveAs(outputPath, "", "", "", IchitaroLib.FileType.TaroV8, IchitaroLib.TextCodeSet.ShiftJis, True, False, 1)
+            ichitaro.Close(IchitaroLib.SaveChanges.NotSave)
+            ichitaro.Quit()
         Catch ex As Exception
             If _mode = mode.output Then
                 Console.WriteLine("エラー：" + ex.Message)
@@ -774,9 +774,9 @@ Public Class frmOutputDialog
                 MsgBoxErr("印刷に失敗しました。")
             End If
         Finally
-            juctaro.Close(IchitaroLib.SaveChanges.NotSave)
-            juctaro.Quit()
-            juctaro = Nothing
+            ichitaro.Close(IchitaroLib.SaveChanges.NotSave)
+            ichitaro.Quit()
+            ichitaro = Nothing
         End Try
     End Sub
 

@@ -892,8 +892,8 @@ Public Class frmWizard
         ' The result is discarded; only the side effect of creating the instance matters here.
         Console.WriteLine("frmWizard:readBookHistFile")
         Call TSBookHist.GetInstance()
-        Dim chfc As New TSBookHistCtrl
-        chfc.ReadCondition()
+        Dim bookHistCtrl As New TSBookHistCtrl
+        bookHistCtrl.ReadCondition()
     End Sub
 
     '履歴ファイルを書きこみます。    
@@ -902,8 +902,8 @@ Public Class frmWizard
         With _tsBookHist
             .エディション別教科 = _uctlBook.SubjectId
         End With
-        Dim chfc As New TSBookHistCtrl
-        chfc.WriteCondition()
+        Dim bookHistCtrl As New TSBookHistCtrl
+        bookHistCtrl.WriteCondition()
     End Sub
 
     ''' <summary>
@@ -1479,49 +1479,49 @@ Public Class frmWizard
     ''' conditions. ConditionData9 goes into the usage history.
     ''' </summary>
     Private Sub setMiniTestInfo()
-        Dim ctrlmd As TSMiniTestFiles = TSMiniTestFiles.GetInstance
+        Dim miniTestFiles As TSMiniTestFiles = TSMiniTestFiles.GetInstance
         With _tsConditionData
-            .範囲1数 = getRowcount(ctrlmd.RangeData1)
-            .範囲1 = makeRangeHt(.範囲1, ctrlmd.RangeData1.Data)
+            .範囲1数 = getRowcount(miniTestFiles.RangeData1)
+            .範囲1 = makeRangeHt(.範囲1, miniTestFiles.RangeData1.Data)
 
-            .範囲2数 = getRowcount(ctrlmd.RangeData2)
-            .範囲2 = makeRangeHt(.範囲2, ctrlmd.RangeData2.Data)
+            .範囲2数 = getRowcount(miniTestFiles.RangeData2)
+            .範囲2 = makeRangeHt(.範囲2, miniTestFiles.RangeData2.Data)
 
-            .範囲3数 = getRowcount(ctrlmd.RangeData3)
-            .範囲3 = makeRangeHt(.範囲3, ctrlmd.RangeData3.Data)
+            .範囲3数 = getRowcount(miniTestFiles.RangeData3)
+            .範囲3 = makeRangeHt(.範囲3, miniTestFiles.RangeData3.Data)
 
-            .範囲4数 = getRowcount(ctrlmd.RangeData4)
-            .範囲4 = makeRangeHt(.範囲4, ctrlmd.RangeData4.Data)
+            .範囲4数 = getRowcount(miniTestFiles.RangeData4)
+            .範囲4 = makeRangeHt(.範囲4, miniTestFiles.RangeData4.Data)
 
-            .範囲5数 = getRowcount(ctrlmd.RangeData5)
-            .範囲5 = makeRangeHt(.範囲5, ctrlmd.RangeData5.Data)
+            .範囲5数 = getRowcount(miniTestFiles.RangeData5)
+            .範囲5 = makeRangeHt(.範囲5, miniTestFiles.RangeData5.Data)
 
-            .絞込み条件１数 = getRowcount(ctrlmd.ConditionData1)
-            .絞込み条件１ = makeRangeHt(.絞込み条件１, ctrlmd.ConditionData1.Data)
+            .絞込み条件１数 = getRowcount(miniTestFiles.ConditionData1)
+            .絞込み条件１ = makeRangeHt(.絞込み条件１, miniTestFiles.ConditionData1.Data)
 
-            .絞込み条件２数 = getRowcount(ctrlmd.ConditionData2)
-            .絞込み条件２ = makeRangeHt(.絞込み条件２, ctrlmd.ConditionData2.Data)
+            .絞込み条件２数 = getRowcount(miniTestFiles.ConditionData2)
+            .絞込み条件２ = makeRangeHt(.絞込み条件２, miniTestFiles.ConditionData2.Data)
 
-            .絞込み条件３数 = getRowcount(ctrlmd.ConditionData3)
-            .絞込み条件３ = makeRangeHt(.絞込み条件３, ctrlmd.ConditionData3.Data)
+            .絞込み条件３数 = getRowcount(miniTestFiles.ConditionData3)
+            .絞込み条件３ = makeRangeHt(.絞込み条件３, miniTestFiles.ConditionData3.Data)
 
-            .絞込み条件４数 = getRowcount(ctrlmd.ConditionData4)
-            .絞込み条件４ = makeRangeHt(.絞込み条件４, ctrlmd.ConditionData4.Data)
+            .絞込み条件４数 = getRowcount(miniTestFiles.ConditionData4)
+            .絞込み条件４ = makeRangeHt(.絞込み条件４, miniTestFiles.ConditionData4.Data)
 
-            .絞込み条件５数 = getRowcount(ctrlmd.ConditionData5)
-            .絞込み条件５ = makeRangeHt(.絞込み条件５, ctrlmd.ConditionData5.Data)
+            .絞込み条件５数 = getRowcount(miniTestFiles.ConditionData5)
+            .絞込み条件５ = makeRangeHt(.絞込み条件５, miniTestFiles.ConditionData5.Data)
 
-            .絞込み条件６数 = getRowcount(ctrlmd.ConditionData6)
-            .絞込み条件６ = makeRangeHt(.絞込み条件６, ctrlmd.ConditionData6.Data)
+            .絞込み条件６数 = getRowcount(miniTestFiles.ConditionData6)
+            .絞込み条件６ = makeRangeHt(.絞込み条件６, miniTestFiles.ConditionData6.Data)
 
-            .絞込み条件７数 = getRowcount(ctrlmd.ConditionData7)
-            .絞込み条件７ = makeRangeHt(.絞込み条件７, ctrlmd.ConditionData7.Data)
+            .絞込み条件７数 = getRowcount(miniTestFiles.ConditionData7)
+            .絞込み条件７ = makeRangeHt(.絞込み条件７, miniTestFiles.ConditionData7.Data)
 
-            .絞込み条件８数 = getRowcount(ctrlmd.ConditionData8)
-            .絞込み条件８ = makeRangeHt(.絞込み条件８, ctrlmd.ConditionData8.Data)
+            .絞込み条件８数 = getRowcount(miniTestFiles.ConditionData8)
+            .絞込み条件８ = makeRangeHt(.絞込み条件８, miniTestFiles.ConditionData8.Data)
 
-            .条件使用履歴数 = getRowcount(ctrlmd.ConditionData9)
-            .条件使用履歴 = makeRangeHt(.条件使用履歴, ctrlmd.ConditionData9.Data)
+            .条件使用履歴数 = getRowcount(miniTestFiles.ConditionData9)
+            .条件使用履歴 = makeRangeHt(.条件使用履歴, miniTestFiles.ConditionData9.Data)
 
         End With
 

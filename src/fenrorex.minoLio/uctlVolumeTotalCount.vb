@@ -270,38 +270,38 @@ Public Class uctlVolumeTotalCount
     Private Sub setConditionSummary()
         Console.WriteLine("uctlVolumeTotalCount:setConditionSummary:" & Now.ToString)
         With Me.btnDetail
-            Dim huga As TSConditionData = TSConditionData.GetInstance
+            Dim conditionData As TSConditionData = TSConditionData.GetInstance
             Dim numbers As New Text.StringBuilder
             numbers.Clear()
             ' Only whether anything was appended matters, so a single non-empty condition is
             ' enough to mark the button as selected.
-            If Not huga.絞込み条件１文字列(False).Length.Equals(0) Then
+            If Not conditionData.絞込み条件１文字列(False).Length.Equals(0) Then
                 numbers.Append("1")
             End If
-            If Not huga.絞込み条件２文字列(False).Length.Equals(0) Then
+            If Not conditionData.絞込み条件２文字列(False).Length.Equals(0) Then
                 numbers.Append("2")
             End If
-            If Not huga.絞込み条件３文字列(False).Length.Equals(0) Then
+            If Not conditionData.絞込み条件３文字列(False).Length.Equals(0) Then
                 numbers.Append("3")
             End If
-            If Not huga.絞込み条件４文字列(False).Length.Equals(0) Then
+            If Not conditionData.絞込み条件４文字列(False).Length.Equals(0) Then
                 numbers.Append("4")
             End If
-            If Not huga.絞込み条件５文字列(False).Length.Equals(0) Then
+            If Not conditionData.絞込み条件５文字列(False).Length.Equals(0) Then
                 numbers.Append("5")
             End If
-            If Not huga.絞込み条件６文字列(False).Length.Equals(0) Then
+            If Not conditionData.絞込み条件６文字列(False).Length.Equals(0) Then
                 numbers.Append("6")
             End If
-            If Not huga.絞込み条件７文字列(False).Length.Equals(0) Then
+            If Not conditionData.絞込み条件７文字列(False).Length.Equals(0) Then
                 numbers.Append("7")
             End If
-            If Not huga.絞込み条件８文字列(False).Length.Equals(0) Then
+            If Not conditionData.絞込み条件８文字列(False).Length.Equals(0) Then
                 numbers.Append("8")
             End If
 
             ' A non-empty usage history counts as an active condition just like conditions 1 to 8.
-            If Not huga.条件使用履歴文字列(False).Length.Equals(0) Then
+            If Not conditionData.条件使用履歴文字列(False).Length.Equals(0) Then
                 numbers.Append("9")
             End If
 

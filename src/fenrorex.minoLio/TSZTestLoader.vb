@@ -129,11 +129,11 @@ Public Class TSZTestLoader
                         'エクセル側でソートをII、III、設定をした時にCSVの一番上のレコードが遷移後単一帳票での
                         '設定で出力されてしまうので、数字を基点に並び変える
                         If isColumn Then
-                            newDt.Columns.Add(col.ColumnName.ToString(), Type.GetType("System.Int32"))
-                            firstColumName = col.ColumnName.ToString
+                            newDt.Columns.Add(col.ColumnName, Type.GetType("System.Int32"))
+                            firstColumName = col.ColumnName
                             isColumn = False
                         Else
-                            newDt.Columns.Add(col.ColumnName.ToString(), Type.GetType("System.String"))
+                            newDt.Columns.Add(col.ColumnName, Type.GetType("System.String"))
                         End If
 
                     Next

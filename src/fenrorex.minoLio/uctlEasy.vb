@@ -954,7 +954,7 @@ Public Class uctlEasy
                 count = longPreview.getQuestionCount
                 ' Long-sentence tests take their cap from application settings; other tests are
                 ' capped at 200.
-                maxCount = CInt(My.Settings.long_sentence_max_question)
+                maxCount = My.Settings.long_sentence_max_question
             Else
                 '絞込み後出題可能数カウント
                 count = _narrowDT.Rows.Count

@@ -185,7 +185,7 @@ Public Class uctlVolumeTotalCount
             If TSCommon.purposeType = fenrorex.telmeRa.TSConstants.TestType.Id.Longsentence OrElse TSCommon.purposeType = fenrorex.telmeRa.TSConstants.TestType.Id.LongSentenceFilling Then
                 Dim hug As LongSentenceFillingPreviwe = LongSentenceFillingPreviwe.GetInstance
                 len = hug.getQuestionCount()
-                MaximumNum = CInt(My.Settings.long_sentence_max_question)
+                MaximumNum = My.Settings.long_sentence_max_question
             Else '１文１問出題のタイプのテストの場合
                 '問題数　１文に１問出題 
                 len = DataSource.Rows.Count

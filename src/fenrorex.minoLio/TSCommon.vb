@@ -556,8 +556,7 @@ System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpszShortPath As Sys
             Return marutsukiList(index)
         End If
 
-        Dim ex As System.Exception = New System.Exception("選択問題の選択肢数が不正です。")
-        Throw ex
+        Throw New System.Exception("選択問題の選択肢数が不正です。")
     End Function
 
     ''' <summary>指定された文字が丸付き文字か判定する</summary>

@@ -132,8 +132,7 @@ Public Class TSMiniTestDataControler
             view.RowFilter = fltstr
             Console.WriteLine("範囲指定 フィルタ処理 終了：" & Now.ToString)
 
-            Dim ndData As DataTable = view.ToTable
-            Return ndData
+            Return view.ToTable
 
         Catch ex As Exception
             Throw ex
@@ -206,9 +205,7 @@ Public Class TSMiniTestDataControler
 
             Console.WriteLine("絞込み指定 フィルタ処理 終了：" & Now.ToString)
 
-            Dim endData As DataTable = view.ToTable
-
-            Return endData
+            Return view.ToTable
 
         Catch ex As Exception
             Throw ex
@@ -339,8 +336,7 @@ Public Class TSMiniTestDataControler
         Next
         ' Removes only the first "or", which is the leading joiner. Every appended clause
         ' starts with " or (".
-        Dim s As String = Replace(sb.ToString(), "or", "", 1, 1)
-        Return s
+        Return Replace(sb.ToString(), "or", "", 1, 1)
     End Function
 
 #End Region

@@ -119,8 +119,7 @@ Public Class TSWizardVolume
     End Sub
 
     Public Function InputCheck() As Boolean Implements IWizardState.InputCheck
-        Dim result As Boolean = _frm._uctlVolume.Inputchk()
-        Return result
+        Return _frm._uctlVolume.Inputchk()
     End Function
 
     Public Sub SaveCondition() Implements IWizardState.SaveCondition

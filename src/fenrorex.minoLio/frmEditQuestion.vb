@@ -291,8 +291,7 @@ Public Class frmEditQuestion
 
 
             '開発フォルダ（exeの一つ上なのでMainがレベル０）の場合のみファイルに保存
-            Dim tsCondition As TSSysCondition = TSSysCondition.GetInstance
-            If tsCondition.インストール状況 = runMode.Dev Then
+            If TSSysCondition.GetInstance.インストール状況 = runMode.Dev Then
 
                 Dim tsConditionData As TSConditionData = TSConditionData.GetInstance
                 Dim filePath As String = TSCommon.QuestionFolderPath(True, tsConditionData.科目, tsConditionData.書籍コード, tsConditionData.書籍バージョン, TestType.Id.MiniTest)

@@ -157,14 +157,12 @@ Public Class frmMainMDI
 
         '(1)印刷設定を取得
         TSLog.WriteLog("印刷設定ファイル情報の取得を開始します。", TSLog.EventName.再起動ログ)
-        Dim pageSetting As TSPageSetting = TSPageSetting.GetInstance
-        pageSetting.ReadCondition(TSConstants.SettingFilePathType.印刷設定)
+        TSPageSetting.GetInstance.ReadCondition(TSConstants.SettingFilePathType.印刷設定)
         TSLog.WriteLog("印刷設定ファイル情報の取得を終了します。", TSLog.EventName.再起動ログ)
 
         '(2)各種設定取得
         TSLog.WriteLog("各種設定ファイル情報の取得を開始します。", TSLog.EventName.再起動ログ)
-        Dim commSetting As TSCommonSetting = TSCommonSetting.GetInstance
-        commSetting.ReadCondition(TSConstants.CommonSettingFilePathType.利用者設定)
+        TSCommonSetting.GetInstance.ReadCondition(TSConstants.CommonSettingFilePathType.利用者設定)
         TSLog.WriteLog("各種設定ファイル情報の取得を終了します。", TSLog.EventName.再起動ログ)
 
         '(3)外字登録
@@ -454,8 +452,7 @@ Public Class frmMainMDI
             Dim sLastModified As String = res.Headers("Last-Modified")
             ' DateTime.Parse turns an HTTP date ending in "GMT" into local time. A missing header
             ' makes Parse throw, and the exception reaches the caller.
-            Dim dtModified As DateTime = DateTime.Parse(sLastModified)
-            Return dtModified
+            Return DateTime.Parse(sLastModified)
         Finally
             'HttpWebResponseをクローズする
             If Not res Is Nothing Then
@@ -1039,8 +1036,7 @@ Public Class frmMainMDI
         Dim result As Boolean
 
         If TSCommon.purposeType = TSConstants.TestType.Id.自由英作_確認テスト OrElse TSCommon.purposeType = TSConstants.TestType.Id.記述_確認テスト_２問１セット Then
-            Dim Previwe As LongSentenceFillingPreviwe = LongSentenceFillingPreviwe.GetInstance
-            result = Previwe.CreateTest
+            result = LongSentenceFillingPreviwe.GetInstance.CreateTest
 
             ' On failure the wizard reopens at the tab for the purpose, and False is returned with
             ' no editor created.
@@ -1048,8 +1044,7 @@ Public Class frmMainMDI
                 'テスト作成に失敗した場合
 
                 '作成条件設定に戻る
-                Dim _conditionData As TSConditionData = TSConditionData.GetInstance
-                Select Case _conditionData.目的
+                Select Case TSConditionData.GetInstance.目的
                     Case TSConstants.TestType.Id.自由英作_確認テスト
                         ShowWizard(TSConstants.wizardTabIndex.問題数指定タブ)
                     Case TSConstants.TestType.Id.記述_確認テスト_２問１セット
@@ -1059,15 +1054,13 @@ Public Class frmMainMDI
             End If
 
         Else
-            Dim Mini As TSMiniTestCreator = TSMiniTestCreator.GetInstance
-            result = Mini.CreateMiniTest
+            result = TSMiniTestCreator.GetInstance.CreateMiniTest
 
             If result = False Then
                 'テスト作成に失敗した場合
 
                 '作成条件設定に戻る
-                Dim _conditionData As TSConditionData = TSConditionData.GetInstance
-                Select Case _conditionData.目的
+                Select Case TSConditionData.GetInstance.目的
                     Case TSConstants.TestType.Id.単語_ミニテスト
                         ShowWizard(TSConstants.wizardTabIndex.問題数指定タブ)
                     Case TSConstants.TestType.Id.聴解_ミニテスト
@@ -1446,8 +1439,7 @@ Public Class frmMainMDI
 
     Private Sub FenrorexLinkToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FenrorexLinkToolStripMenuItem.Click
 
-        Dim strUri As String = My.Settings.FENROREX_URL
-        System.Diagnostics.Process.Start(strUri)
+        System.Diagnostics.Process.Start(My.Settings.FENROREX_URL)
 
     End Sub
     Private Sub AudioPlayToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AudioPlayToolStripMenuItem.Click

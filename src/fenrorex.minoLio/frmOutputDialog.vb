@@ -858,10 +858,7 @@ Public Class frmOutputDialog
         Else
             isIchitaro = False
         End If
-        Dim orutpt As New OutPutRTF(pageSetting)
-        Dim rtfstr As String
-        rtfstr = orutpt.CreateRTF(richtextbox)
-        Return rtfstr
+        Return New OutPutRTF(pageSetting).CreateRTF(richtextbox)
 
     End Function
 
@@ -1440,8 +1437,7 @@ Public Class frmOutputDialog
 
         Try
 
-            Dim tsc As TSSysCondition = TSSysCondition.GetInstance
-            If tsc.インストール状況 <> fenrorex.telmeRa.TSConstants.runMode.SASIKAE_ON Then
+            If TSSysCondition.GetInstance.インストール状況 <> fenrorex.telmeRa.TSConstants.runMode.SASIKAE_ON Then
                 Return
             End If
 

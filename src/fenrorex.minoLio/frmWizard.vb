@@ -127,8 +127,7 @@ Public Class frmWizard
         '初期化などの処理をこの行の下に追加します。
         setBtnImgList()
         initStepFlow()
-        Dim t As TSMiniTestFiles = TSMiniTestFiles.GetInstance
-        t.Init()
+        TSMiniTestFiles.GetInstance.Init()
 
         Call initUCtrl()
         ' Mono draws no digits in a right-aligned NumericUpDown, so there the number boxes of the
@@ -1557,8 +1556,7 @@ Public Class frmWizard
         ' With no range method set, DataSource and NarrowDownData keep their previous tables.
         If _tsConditionData.出題範囲指定方法 = TSConstants.conditionWay_range.none Then Exit Sub
         Dim tsMiniTestfile As TSMiniTestFiles = TSMiniTestFiles.GetInstance
-        Dim tsmtdc As New TSMiniTestDataControler
-        _uctlVolume.DataSource = tsmtdc.NarrowDownToRangesData(tsMiniTestfile.MondaiData.Data)
+        _uctlVolume.DataSource = New TSMiniTestDataControler().NarrowDownToRangesData(tsMiniTestfile.MondaiData.Data)
         ' NarrowDownData always ends up as the same table as the volume page's DataSource.
         NarrowDownData = _uctlVolume.DataSource
     End Sub

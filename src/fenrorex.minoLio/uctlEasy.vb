@@ -804,8 +804,7 @@ Public Class uctlEasy
            TSCommon.purposeType = TSConstants.TestType.Id.CombinationLongSentence Then
 
             '長文問題の出題数
-            Dim longPreview As LongSentenceFillingPreviwe = LongSentenceFillingPreviwe.GetInstance
-            miniCount = longPreview.getQuestionCount
+            miniCount = LongSentenceFillingPreviwe.GetInstance.getQuestionCount
         Else
             'テスト数
             For Each vRow As DataRow In _dsVolume.Tables("DTMONDAI").Rows
@@ -950,8 +949,7 @@ Public Class uctlEasy
             '長文問題の場合、上限は設定値とする
             If TSCommon.purposeType = TSConstants.TestType.Id.LongSentence OrElse _
                 TSCommon.purposeType = TSConstants.TestType.Id.CombinationLongSentence Then
-                Dim longPreview As LongSentenceFillingPreviwe = LongSentenceFillingPreviwe.GetInstance
-                count = longPreview.getQuestionCount
+                count = LongSentenceFillingPreviwe.GetInstance.getQuestionCount
                 ' Long-sentence tests take their cap from application settings; other tests are
                 ' capped at 200.
                 maxCount = My.Settings.long_sentence_max_question

@@ -391,8 +391,7 @@ Public Class KiseiDataState
 
 #End Region
     Public Sub SaveOpenFileName(ByVal fileName As String) Implements IRange2State.SaveOpenFileName
-        Dim condition As TSConditionData = TSConditionData.GetInstance
-        condition.既成データ = fileName
+        TSConditionData.GetInstance.既成データ = fileName
     End Sub
 
     ''' <summary>
@@ -430,8 +429,7 @@ Public Class HonbunDataState
     ''' Honbun stores the opened name in 本文データ, while Kisei stores it in 既成データ.
     ''' </summary>
     Public Sub SaveOpenFileName(ByVal fileName As String) Implements IRange2State.SaveOpenFileName
-        Dim condition As TSConditionData = TSConditionData.GetInstance
-        condition.本文データ = fileName
+        TSConditionData.GetInstance.本文データ = fileName
     End Sub
 
     Public Overrides Function ToString() As String

@@ -99,8 +99,7 @@ Public Class uctlVolume
             'データチェック&確認
             If sender IsNot rbtAll AndAlso _
                _tsConditionData.個別に問題が設定されているか() = True Then
-                Dim result As DialogResult = MsgBox.MsgBoxOKCancel("個別に指定された問題がクリアされますがよろしいですか？")
-                If result = DialogResult.Cancel Then
+                If MsgBox.MsgBoxOKCancel("個別に指定された問題がクリアされますがよろしいですか？") = DialogResult.Cancel Then
                     Exit Sub
                 End If
                 ' Clearing happens only after OK and before the new mode is loaded.
@@ -223,8 +222,7 @@ Public Class uctlVolume
         End If
         Dim tsCtrl As New TSMiniTestDataControler
         ' Narrowing works on a copy, so DataSource itself is not modified.
-        Dim ds As DataTable = tsCtrl.NarrowDownToConditionsData(Me.DataSource.Copy)
-        Return ds
+        Return tsCtrl.NarrowDownToConditionsData(Me.DataSource.Copy)
     End Function
 
     ''' <summary>

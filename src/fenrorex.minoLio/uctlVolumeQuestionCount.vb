@@ -1120,8 +1120,7 @@ Public Class uctlVolumeQuestionCount
         dt.Clear()
 
         Dim selView As DataView
-        Dim tmd As New TSMiniTestDataControler
-        selView = tmd.GetShutsudaiCount(Me.DataSource).DefaultView
+        selView = New TSMiniTestDataControler().GetShutsudaiCount(Me.DataSource).DefaultView
 
         selView.RowFilter = ""
         selView.Sort = "章番号,節番号,項番号,問題形式"

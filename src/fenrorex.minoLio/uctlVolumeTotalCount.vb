@@ -183,8 +183,7 @@ Public Class uctlVolumeTotalCount
             ' Long-sentence types count questions from the preview singleton rather than from the
             ' table rows, and take their cap from the settings.
             If TSCommon.purposeType = fenrorex.telmeRa.TSConstants.TestType.Id.Longsentence OrElse TSCommon.purposeType = fenrorex.telmeRa.TSConstants.TestType.Id.LongSentenceFilling Then
-                Dim hug As LongSentenceFillingPreviwe = LongSentenceFillingPreviwe.GetInstance
-                len = hug.getQuestionCount()
+                len = LongSentenceFillingPreviwe.GetInstance.getQuestionCount()
                 MaximumNum = My.Settings.long_sentence_max_question
             Else '１文１問出題のタイプのテストの場合
                 '問題数　１文に１問出題 

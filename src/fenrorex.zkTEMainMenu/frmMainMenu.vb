@@ -43,10 +43,7 @@ Public Class frmMainMenu
     '1-テストエディタを起動するボタン(CD起動)
     Private Sub btnRun_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRun.Click
         Try
-            Dim tempPath As String = IO.Path.Combine _
-                                       (Application.StartupPath, _
-                                        _testEditorApplicationName)
-            System.Diagnostics.Process.Start(tempPath)
+            System.Diagnostics.Process.Start(IO.Path.Combine(Application.StartupPath, _testEditorApplicationName))
             ' The menu closes only after Start succeeds; on failure it stays open to show the
             ' error.
             Me.Dispose()

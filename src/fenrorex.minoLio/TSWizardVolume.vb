@@ -131,11 +131,11 @@ Public Class TSWizardVolume
     End Sub
 
     Public Sub DoOpenHelp(ByVal context As IWizardContext) Implements IWizardState.DoOpenHelp
-        ' Purpose types 6 and 8 get their own help topics. Every other type falls back to the
+        ' These two purpose types get their own help topics. Every other type falls back to the
         ' general topic.
-        If TSCommon.purposeType = 6 Then
+        If TSCommon.purposeType = TestType.Id.longSentenceNormal Then
             context.OpenHelpWindow("02080202")
-        ElseIf TSCommon.purposeType = 8 Then
+        ElseIf TSCommon.purposeType = TestType.Id.listeningNormal Then
             context.OpenHelpWindow("02090202")
         Else
             context.OpenHelpWindow("02040302")

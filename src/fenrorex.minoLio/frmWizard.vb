@@ -471,12 +471,12 @@ Public Class frmWizard
 
     Private Sub btnMode_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEasy.GotFocus, btnDetail.GotFocus, btnEasy.MouseHover, btnDetail.MouseHover
         Dim btn As Button = TryCast(sender, Button)
-        btn.ImageIndex = 1
+        btn.ImageIndex = TSConstants.wizardBtnIndex.IMG_OVER
     End Sub
 
     Private Sub btnMode_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEasy.LostFocus, btnDetail.LostFocus, btnEasy.MouseLeave, btnDetail.MouseLeave
         Dim btn As Button = TryCast(sender, Button)
-        btn.ImageIndex = 0
+        btn.ImageIndex = TSConstants.wizardBtnIndex.IMG_ON
 
     End Sub
 
@@ -497,12 +497,12 @@ Public Class frmWizard
 
     Private Sub wizbtn_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnReturn.LostFocus, btnNext.LostFocus, btnMake.LostFocus, btnHelp.LostFocus, btnReturn.MouseLeave, btnNext.MouseLeave, btnHelp.MouseLeave, btnMake.MouseLeave, btnOpen.LostFocus, btnOpen.MouseLeave, btnCopy.LostFocus, btnCopy.MouseLeave
         Dim btn As Button = TryCast(sender, Button)
-        btn.ImageIndex = 0
+        btn.ImageIndex = TSConstants.wizardBtnIndex.IMG_ON
     End Sub
 
     Private Sub wizbtn_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnReturn.GotFocus, btnNext.GotFocus, btnMake.GotFocus, btnHelp.GotFocus, btnReturn.MouseHover, btnNext.MouseHover, btnHelp.MouseHover, btnMake.MouseHover, btnOpen.MouseHover, btnOpen.GotFocus, btnCopy.MouseHover, btnCopy.GotFocus
         Dim btn As Button = TryCast(sender, Button)
-        btn.ImageIndex = 1
+        btn.ImageIndex = TSConstants.wizardBtnIndex.IMG_OVER
     End Sub
 
     ''' <summary>
@@ -512,8 +512,8 @@ Public Class frmWizard
     Private Sub navbtn_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBook.GotFocus, btnRange.GotFocus, btnVolume.GotFocus, btnOption.GotFocus, btnPreview.GotFocus, btnRange2.GotFocus, btnRange3.GotFocus, btnBook.MouseHover, btnRange.MouseHover, btnVolume.MouseHover, btnOption.MouseHover, btnPreview.MouseHover, btnRange2.MouseHover, btnRange3.MouseHover
         SuspendLayout()
         Dim btn As Button = TryCast(sender, Button)
-        If btn.ImageIndex <> 0 Then
-            btn.ImageIndex = 2
+        If btn.ImageIndex <> TSConstants.naviBtnIndex.IMG_OFF Then
+            btn.ImageIndex = TSConstants.naviBtnIndex.IMG_OVER
         End If
         ResumeLayout()
     End Sub
@@ -907,7 +907,7 @@ Public Class frmWizard
 
     ''' <summary>
     ''' The navigation lists hold four images in the order off, on, over, selected, matching
-    ''' naviBtnIndex and the literal 0 and 2 used in navbtn_GotFocus. The Book list repeats its on
+    ''' naviBtnIndex, which navbtn_GotFocus also uses. The Book list repeats its on
     ''' image at indexes 0 and 1 because that step is never shown as off. The wizard and mode
     ''' buttons hold two images, 0 for normal and 1 for hover.
     ''' </summary>

@@ -165,7 +165,7 @@ Public Class uctlEasy
         With Me.btnRange
             .ImageList = imgList
             .Tag = TSConstants.wizardBtnIndex.btnRange
-            .ImageIndex = 0
+            .ImageIndex = TSConstants.wizardBtnIndex.IMG_ON
         End With
 
         Console.WriteLine("uctlEasy:New:end")
@@ -255,12 +255,12 @@ Public Class uctlEasy
 
     Private Sub btnRange_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRange.GotFocus, btnRange.MouseHover
         Dim btn As Button = TryCast(sender, Button)
-        btn.ImageIndex = 1
+        btn.ImageIndex = TSConstants.wizardBtnIndex.IMG_OVER
     End Sub
 
     Private Sub btnRange_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRange.LostFocus, btnRange.MouseLeave
         Dim btn As Button = TryCast(sender, Button)
-        btn.ImageIndex = 0
+        btn.ImageIndex = TSConstants.wizardBtnIndex.IMG_ON
     End Sub
 
 

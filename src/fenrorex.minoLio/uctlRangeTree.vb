@@ -60,10 +60,10 @@ Public Class uctlRangeTree
         Dim selflag As Boolean
         If sender Is btnSelectAll Then
             selflag = True
-            selind = 1
+            selind = TriStateTreeView.CheckStates.Checked
         Else
             selflag = False
-            selind = 0
+            selind = TriStateTreeView.CheckStates.Unchecked
         End If
         ' Suppresses AfterCheck for every node changed here, so CheckedChange is raised once after
         ' the loop rather than once per node.
@@ -221,15 +221,15 @@ Public Class uctlRangeTree
                         ' expanded.
                         Select Case strparam(0)
                             Case 1
-                                tn.StateImageIndex = 1
+                                tn.StateImageIndex = TriStateTreeView.CheckStates.Checked
                                 tn.Checked = True
                                 tn.ExpandAll()
                             Case Else
-                                tn.StateImageIndex = 2
+                                tn.StateImageIndex = TriStateTreeView.CheckStates.Indeterminate
                                 tn.Expand()
                         End Select
                     Else
-                        tn.StateImageIndex = 0
+                        tn.StateImageIndex = TriStateTreeView.CheckStates.Unchecked
                         tn.Checked = False
                     End If
                 End If

@@ -22,13 +22,13 @@ Public Class TSPageSetting
     Public Const cst_DispCmbNarrow As String = "狭い"
 
     '初期値（未設定エラーを回避するためにシステム設定ファイルを生成する）
-    Private Const cst_UnfilledSp_Top As TSConstants.Layout.MarginSize.Id = CType(1, TSConstants.Layout.MarginSize.Id)
-    Private Const cst_UnfilledSp_bottom As TSConstants.Layout.MarginSize.Id = CType(1, TSConstants.Layout.MarginSize.Id)
-    Private Const cst_UnfilledSp_Left As TSConstants.Layout.MarginSize.Id = CType(1, TSConstants.Layout.MarginSize.Id)
-    Private Const cst_UnfilledSp_Right As TSConstants.Layout.MarginSize.Id = CType(1, TSConstants.Layout.MarginSize.Id)
-    Private Const cst_Font As Integer = 1
-    Private Const cst_LineSp As Integer = 1
-    Private Const cst_PageSize As Integer = 1
+    Private Const cst_UnfilledSp_Top As TSConstants.Layout.MarginSize.Id = TSConstants.Layout.MarginSize.Id.midium
+    Private Const cst_UnfilledSp_bottom As TSConstants.Layout.MarginSize.Id = TSConstants.Layout.MarginSize.Id.midium
+    Private Const cst_UnfilledSp_Left As TSConstants.Layout.MarginSize.Id = TSConstants.Layout.MarginSize.Id.midium
+    Private Const cst_UnfilledSp_Right As TSConstants.Layout.MarginSize.Id = TSConstants.Layout.MarginSize.Id.midium
+    Private Const cst_Font As Integer = TSConstants.Layout.FontSize.Id.midium
+    Private Const cst_LineSp As Integer = TSConstants.Layout.LineSpace.Id.midium
+    Private Const cst_PageSize As Integer = TSConstants.Layout.PaperSize.Id.B5
 
     Private _TSPageSetting As TSPageSetting
     Private _xmlThemeData As DataTable

@@ -208,19 +208,19 @@ Public Class frmSave
             Case 0
                 '一般テスト
                 TSCommon.purposeType = TSConstants.TestType.Id.記述問題２
-                spdSave_Sheet1.Columns(7).Label = "出題数"
+                spdSave_Sheet1.Columns(Column.questionCount).Label = "出題数"
             Case 1
                 '長文テスト
                 TSCommon.purposeType = TSConstants.TestType.Id.長文テスト２
 
                 'コード追加ここから
-                spdSave_Sheet1.Columns(7).Label = "空所の数"
+                spdSave_Sheet1.Columns(Column.questionCount).Label = "空所の数"
                 'コード追加ここまで
 
             Case 2
                 '聞き取りテスト
                 TSCommon.purposeType = TSConstants.TestType.Id.聞き取りテスト２
-                spdSave_Sheet1.Columns(7).Label = "出題数"
+                spdSave_Sheet1.Columns(Column.questionCount).Label = "出題数"
         End Select
 
         Init()

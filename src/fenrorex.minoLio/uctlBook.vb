@@ -833,8 +833,8 @@ Public Partial Class uctlBook
                 ' Columns 0 and 1 are columns.id and columns.version. If no row matches, no row is
                 ' selected here.
                 For rowIndex As Integer = 0 To .RowCount - 1
-                    currentBookId = .GetValue(rowIndex, 0).ToString.PadLeft(4, "0"c)
-                    currentBookVersion = .GetValue(rowIndex, 1).ToString.PadLeft(3, "0"c)
+                    currentBookId = .GetValue(rowIndex, columns.id).ToString.PadLeft(4, "0"c)
+                    currentBookVersion = .GetValue(rowIndex, columns.version).ToString.PadLeft(3, "0"c)
 
                     If currentBookId.Equals(waitBookId) AndAlso
                        currentBookVersion.Equals(waitBookVersion) = True Then
@@ -930,7 +930,7 @@ Public Partial Class uctlBook
 
         ' Column 2 (columns.type) holds text containing the abbreviations of the test types the
         ' book supports. The easy-mode abbreviation of each kind stands for that kind.
-        Dim rowString As String = spdList.ActiveSheet.GetValue(spdList.ActiveSheet.ActiveRowIndex, 2).ToString
+        Dim rowString As String = spdList.ActiveSheet.GetValue(spdList.ActiveSheet.ActiveRowIndex, columns.type).ToString
 
         If rowString.Contains(TSConstants.TestType.Omission(TSConstants.TestType.Id.ミニテスト_らくらく作成)) Then _isUsable_MiniTest = True
         If rowString.Contains(TSConstants.TestType.Omission(TSConstants.TestType.Id.長文テスト_らくらく作成)) Then _isUsable_LongSentence = True

@@ -4,7 +4,7 @@ Imports fenrorex.minoLio.TSCommon
 Public Class uctlEasy
 #Region "ENUM"
     ''' <summary>
-    ''' Values are spread column indexes. Code also uses the literals 0, 2 and 3, so the order must
+    ''' Values are spread column indexes. Code also uses the literal 3 for count, so the order must
     ''' not change.
     ''' </summary>
     Private Enum column As Integer
@@ -398,7 +398,7 @@ Public Class uctlEasy
                 If index = .ActiveRowIndex Then
                     totalcount += NullToZero(CType(sender, Control).Text)
                 Else
-                    totalcount += NullToZero(.GetValue(index, 3))
+                    totalcount += NullToZero(.GetValue(index, column.count))
                 End If
             Next
         End With
@@ -852,17 +852,17 @@ Public Class uctlEasy
 
             For i As Integer = 0 To cntTotal - 1
 
-                Dim val As Integer = CInt(.GetValue(i, 2))
+                Dim val As Integer = CInt(.GetValue(i, column.countAll))
                 ' DirectCast needs column 3 to hold a NumberCellType, which the designer sets. The
                 ' clone gives each row its own limits; changing the shared instance would change
                 ' every row.
-                Dim tmpCellType As FarPoint.Win.Spread.CellType.NumberCellType = DirectCast(.GetCellType(i, 3), FarPoint.Win.Spread.CellType.NumberCellType)
+                Dim tmpCellType As FarPoint.Win.Spread.CellType.NumberCellType = DirectCast(.GetCellType(i, column.count), FarPoint.Win.Spread.CellType.NumberCellType)
                 Dim cellType As FarPoint.Win.Spread.CellType.NumberCellType = DirectCast(tmpCellType.Clone, FarPoint.Win.Spread.CellType.NumberCellType)
                 ' Example: a type with 50 available questions accepts 0 to 50 in its count cell.
                 cellType.MaximumValue = val
                 cellType.MinimumValue = 0
 
-                .Cells(i, 3).CellType = cellType
+                .Cells(i, column.count).CellType = cellType
             Next
 
         End With
@@ -1071,10 +1071,10 @@ Public Class uctlEasy
                 For idex = 0 To .RowCount - 1
                     ' Column 0 is the hidden type number. Example: type 3 gives key "3,,,,,".
                     ' Hashtable.Add throws if two rows share a type number.
-                    questionNo = .GetValue(idex, 0).ToString
+                    questionNo = .GetValue(idex, column.typeNo).ToString
                     ' CInt of an empty cell value (Nothing) gives 0, so a blank count is saved as
                     ' 0.
-                    count = CInt(.GetValue(idex, 3))
+                    count = CInt(.GetValue(idex, column.count))
                     '問題形式番号_章_節_項
                     key = String.Format("{0},{1},{2},{3},{4},{5}", questionNo, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty)
                     questionHs.Add(key, count)

@@ -205,7 +205,7 @@ Public Class uctlRangeList
             Try
                 ' Column 1 is the text column. With a control 350 wide, the spread becomes 345 and
                 ' the column 340.
-                .ActiveSheet.Columns(1).Width = .Width - 5
+                .ActiveSheet.Columns(column.txt).Width = .Width - 5
             Catch ex As Exception
                 Throw (ex)
             End Try

@@ -956,7 +956,7 @@ Public Class uctlEasy
             Else
                 '絞込み後出題可能数カウント
                 count = _narrowDT.Rows.Count
-                maxCount = 200
+                maxCount = TSConstants.MaxTestQNum
             End If
 
 

@@ -66,9 +66,9 @@ Public Class uctlVolumeQuestionCount
             ' give 200, and no source gives 200.
             _dataSource = value
             If _dataSource Is Nothing Then
-                Me.MaxQNum = 200
-            ElseIf 200 < _dataSource.Rows.Count Then
-                Me.MaxQNum = 200
+                Me.MaxQNum = TSConstants.MaxTestQNum
+            ElseIf TSConstants.MaxTestQNum < _dataSource.Rows.Count Then
+                Me.MaxQNum = TSConstants.MaxTestQNum
             Else
                 Me.MaxQNum = _dataSource.Rows.Count
             End If

@@ -172,7 +172,7 @@ Public Class uctlVolumeTotalCount
         Dim IntTotalNum As Integer
         If DataSource Is Nothing Then
             ' With no data the box still allows up to 200 while MaxQNum and the label show 0.
-            _maxnum = 200
+            _maxnum = fenrorex.telmeRa.TSConstants.MaxTestQNum
             IntTotalNum = 0
             MaxQNum = 0
         Else
@@ -188,7 +188,7 @@ Public Class uctlVolumeTotalCount
             Else '１文１問出題のタイプのテストの場合
                 '問題数　１文に１問出題 
                 len = DataSource.Rows.Count
-                MaximumNum = 200
+                MaximumNum = fenrorex.telmeRa.TSConstants.MaxTestQNum
             End If
 
             ' 最大数と問題（行）数の少ない方を選択する

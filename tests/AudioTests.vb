@@ -5,8 +5,8 @@ Imports fenrorex.telmeRa
 Imports Xunit
 
 ''' <summary>
-''' E24 音声試聴: frmMainMDI.SetData downloads the questions' audio with the EdgeAuth cookie into the
-''' work folder. E23: frmAudioFileConditionSettingDialog joins the files into listen.mp3.
+''' 音声試聴: frmMainMDI.SetData downloads the questions' audio with the EdgeAuth cookie into the
+''' work folder. frmAudioFileConditionSettingDialog joins the files into listen.mp3.
 ''' </summary>
 Public Class AudioTests
 
@@ -125,7 +125,7 @@ Public Class AudioTests
         End Using
     End Sub
 
-    ' E23: 出力 writes listen.mp3: each sentence once, or twice with audio_repeat_pause silences between
+    ' 出力 writes listen.mp3: each sentence once, or twice with audio_repeat_pause silences between
     ' (the dialog opens with audio_isRpeat's choice), and the chosen pause in silences between sentences.
     <Theory>
     <InlineData(False, 3, "A SSS BB")>

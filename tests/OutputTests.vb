@@ -4,7 +4,7 @@ Imports fenrorex.minoLio
 Imports fenrorex.telmeRa
 
 ''' <summary>
-''' E21/E22 出力・印刷: the RTF that frmOutputDialog and OutPutRTF build for the sample test, written
+''' 出力・印刷: the RTF that frmOutputDialog and OutPutRTF build for the sample test, written
 ''' through the word processor the registry names, and the word-processor lookup itself.
 ''' Mono reads MONO_REGISTRY_PATH only at the first registry use in a process, so these tests can't
 ''' switch registries: they write their own entries and put back what was there.

@@ -4,7 +4,7 @@ Imports fenrorex.telmeRa
 Imports Xunit
 
 ''' <summary>
-''' E10–E19: the preview editor (frmTestEditor, one uctlEditor per pattern) after 作成, and its jobs:
+''' The preview editor (frmTestEditor, one uctlEditor per pattern) after 作成, and its jobs:
 ''' add, swap, edit, delete, comment, drag, zoom, re-create, back to the conditions; and the vertical
 ''' editor (frmTestEditorVirtical) for 国語.
 ''' </summary>

@@ -3,7 +3,7 @@ Imports Xunit
 Imports fenrorex.minoLio
 Imports fenrorex.telmeRa
 
-''' <summary>E25–E29: save, open and delete a test (frmSave), 書式設定 (frmPageSetting), 各種設定 (frmCommonSetting).</summary>
+''' <summary>Save, open and delete a test (frmSave), 書式設定 (frmPageSetting), 各種設定 (frmCommonSetting).</summary>
 Public Class SaveAndSettingsTests
 
     Private Shared Function Find(Of T As Control)(ByVal f As Form, ByVal name As String) As T

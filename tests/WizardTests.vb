@@ -3,7 +3,7 @@ Imports fenrorex.minoLio
 Imports fenrorex.telmeRa
 
 ''' <summary>
-''' E03–E09c: the wizard (frmWizard, its pages and states) as the main window opens it, on the
+''' The wizard (frmWizard, its pages and states) as the main window opens it, on the
 ''' sample book 「サンプル英文法ドリル」 (nine questions: 空所補充 4, 四択 5; 難易度 基本/標準/発展).
 ''' </summary>
 Public Class WizardTests

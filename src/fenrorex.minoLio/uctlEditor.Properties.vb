@@ -230,9 +230,9 @@ Partial Public Class uctlEditor
 
     Private Sub InitForm(ByVal classNo As Integer)
         Me.uctlEditMenu.Visible = False
-        Me.uctlEditMenu.Anchor = CType(AnchorStyles.Top Or AnchorStyles.Right, AnchorStyles)
+        Me.uctlEditMenu.Anchor = AnchorStyles.Top Or AnchorStyles.Right
         Me.UctlEditMenu2.Visible = False
-        Me.UctlEditMenu2.Anchor = CType(AnchorStyles.Top Or AnchorStyles.Right, AnchorStyles)
+        Me.UctlEditMenu2.Anchor = AnchorStyles.Top Or AnchorStyles.Right
         _imageList = New Hashtable
 
         _moveDataMemo = New moveDataMemo

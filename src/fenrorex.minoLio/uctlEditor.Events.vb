@@ -37,11 +37,11 @@ Partial Public Class uctlEditor
         '移動元と先のSyomon_dざのデータを移動する(入れ替える)
 
         'tag_fromからdisp_from行の大問・小問Noを求める
-        daimonNo_from = _moveDataMemo.fromDGV.Rows(disp_From).Cells(9).Value
-        syomonNo_from = _moveDataMemo.fromDGV.Rows(disp_From).Cells(10).Value
+        daimonNo_from = _moveDataMemo.fromDGV.Rows(disp_From).Cells(DispDataCol.DaimonNo).Value
+        syomonNo_from = _moveDataMemo.fromDGV.Rows(disp_From).Cells(DispDataCol.SyomonNo).Value
         'tag_toからdisp_to行の大問・小問Noを求める
-        daimonNo_to = _moveDataMemo.toDGV.Rows(disp_To).Cells(9).Value
-        syomonNo_to = _moveDataMemo.toDGV.Rows(disp_To).Cells(10).Value
+        daimonNo_to = _moveDataMemo.toDGV.Rows(disp_To).Cells(DispDataCol.DaimonNo).Value
+        syomonNo_to = _moveDataMemo.toDGV.Rows(disp_To).Cells(DispDataCol.SyomonNo).Value
 
         'tag_fromからtag_fromに対応したsynomon_dt.rowsのindexを求める
         For i = 0 To Syomon_dt.Rows.Count - 1
@@ -147,7 +147,7 @@ Partial Public Class uctlEditor
                     Console.WriteLine("同じ名前")
                     If Not _dropDestinationIsNextRow Then
                         Console.WriteLine("前向き")
-                        Select Case dgv.Rows(_dropDestinationRowIndex).Cells(0).Value
+                        Select Case dgv.Rows(_dropDestinationRowIndex).Cells(DispDataCol.DataType).Value
                             Case DataTypeList.DaimonNo
                                 Console.WriteLine("daimon")
                                 ' For a heading row the line goes at its bottom; for other rows it
@@ -165,7 +165,7 @@ Partial Public Class uctlEditor
                     Console.WriteLine("違う名前")
                     If Not _dropDestinationIsNextRow Then
                         Console.WriteLine("前向き")
-                        Select Case dgv.Rows(_dropDestinationRowIndex).Cells(0).Value
+                        Select Case dgv.Rows(_dropDestinationRowIndex).Cells(DispDataCol.DataType).Value
                             Case DataTypeList.DaimonNo
                                 lineY = dgv.GetRowDisplayRectangle(_dropDestinationRowIndex, False).Bottom - 1
                             Case Else
@@ -173,8 +173,8 @@ Partial Public Class uctlEditor
                         End Select
                     Else
                         Console.WriteLine("後向き")
-                        Console.WriteLine("データタイプ：" & dgv.Rows(_dropDestinationRowIndex).Cells(0).Value)
-                        Select Case dgv.Rows(_dropDestinationRowIndex).Cells(0).Value
+                        Console.WriteLine("データタイプ：" & dgv.Rows(_dropDestinationRowIndex).Cells(DispDataCol.DataType).Value)
+                        Select Case dgv.Rows(_dropDestinationRowIndex).Cells(DispDataCol.DataType).Value
                             Case DataTypeList.SyomonNo
                                 ' Marks below the answer row. It is two rows below a number row
                                 ' and one row below a space row.
@@ -199,7 +199,7 @@ Partial Public Class uctlEditor
                 If dgv.Name = "dgvEditor" Then
                     e.Graphics.DrawLine(markerPen, cst_NewPageLine, lineY, _editMenuDisplay_X, lineY)
                 Else
-                    e.Graphics.DrawLine(markerPen, 0, lineY, dgvEditor2.Columns(2).Width + dgvEditor2.Columns(3).Width + dgvEditor2.Columns(4).Width, lineY)
+                    e.Graphics.DrawLine(markerPen, 0, lineY, dgvEditor2.Columns(DispDataCol.LeftSpace).Width + dgvEditor2.Columns(DispDataCol.MondaiImg).Width + dgvEditor2.Columns(DispDataCol.RightSpace).Width, lineY)
                 End If
             End Using
         End If
@@ -239,7 +239,7 @@ Partial Public Class uctlEditor
         dgv.Invalidate()
 
         ' Cell 6 holds the unique number, the same cell ShowEditMenu stores in _selectUniqueNo.
-        DisplayPreview(3, _moveDataMemo.fromDGV.Rows(fromIndex).Cells(6).Value)
+        DisplayPreview(3, _moveDataMemo.fromDGV.Rows(fromIndex).Cells(DispDataCol.UniqueNo).Value)
     End Sub
 
     'ドラッグが入ってきた時、移動先の情報を保存する
@@ -258,7 +258,7 @@ Partial Public Class uctlEditor
 
         ' Records the grid under the pointer and that row's heading and question numbers as the
         ' destination.
-        _moveDataMemo.SetMoveDataToMemo(dgv, dgv.Rows(hti.RowIndex).Cells(9).Value, dgv.Rows(hti.RowIndex).Cells(10).Value)
+        _moveDataMemo.SetMoveDataToMemo(dgv, dgv.Rows(hti.RowIndex).Cells(DispDataCol.DaimonNo).Value, dgv.Rows(hti.RowIndex).Cells(DispDataCol.SyomonNo).Value)
 
         ' -1 stops MouseMove from starting another DoDragDrop while this drag is under way.
         _ownBeginGrabRowIndex = -1
@@ -320,52 +320,52 @@ Partial Public Class uctlEditor
                 ' marker index moves to the answer row, for example number row 10 to 12. When
                 ' moving up, it moves to the number row, for example answer row 12 to 10.
                 If fromIndex < toIndex Then
-                    If dgv.Rows(toIndex).Cells(0).Value = DataTypeList.SyomonNo Then
+                    If dgv.Rows(toIndex).Cells(DispDataCol.DataType).Value = DataTypeList.SyomonNo Then
                         toIndex = toIndex + 2
                         Console.WriteLine("☆☆☆")
-                    ElseIf dgv.Rows(toIndex).Cells(0).Value = DataTypeList.SyomonSpace Then
+                    ElseIf dgv.Rows(toIndex).Cells(DispDataCol.DataType).Value = DataTypeList.SyomonSpace Then
                         toIndex = toIndex + 1
                         Console.WriteLine("☆☆")
-                    ElseIf dgv.Rows(toIndex).Cells(0).Value = DataTypeList.SyomonNo Then
+                    ElseIf dgv.Rows(toIndex).Cells(DispDataCol.DataType).Value = DataTypeList.SyomonNo Then
                         toIndex = toIndex
                         Console.WriteLine("☆")
-                    ElseIf dgv.Rows(toIndex).Cells(0).Value = DataTypeList.DaimonNo Then
+                    ElseIf dgv.Rows(toIndex).Cells(DispDataCol.DataType).Value = DataTypeList.DaimonNo Then
                         toIndex = toIndex
                         Console.WriteLine("★")
                     End If
                 ElseIf fromIndex > toIndex Then
-                    If dgv.Rows(toIndex).Cells(0).Value = DataTypeList.SyomonAnswer Then
+                    If dgv.Rows(toIndex).Cells(DispDataCol.DataType).Value = DataTypeList.SyomonAnswer Then
                         toIndex = toIndex - 2
                         Console.WriteLine("□□□")
-                    ElseIf dgv.Rows(toIndex).Cells(0).Value = DataTypeList.SyomonSpace Then
+                    ElseIf dgv.Rows(toIndex).Cells(DispDataCol.DataType).Value = DataTypeList.SyomonSpace Then
                         toIndex = toIndex - 1
                         Console.WriteLine("□□")
-                    ElseIf dgv.Rows(toIndex).Cells(0).Value = DataTypeList.SyomonNo Then
+                    ElseIf dgv.Rows(toIndex).Cells(DispDataCol.DataType).Value = DataTypeList.SyomonNo Then
                         toIndex = toIndex
                         Console.WriteLine("□")
-                    ElseIf dgv.Rows(toIndex).Cells(0).Value = DataTypeList.DaimonNo Then
+                    ElseIf dgv.Rows(toIndex).Cells(DispDataCol.DataType).Value = DataTypeList.DaimonNo Then
                         toIndex = toIndex
                         Console.WriteLine("■")
                     End If
                 ElseIf fromIndex = toIndex Then
                     If isNextRow Then
-                        If dgv.Rows(toIndex).Cells(0).Value = DataTypeList.SyomonNo Then
+                        If dgv.Rows(toIndex).Cells(DispDataCol.DataType).Value = DataTypeList.SyomonNo Then
                             toIndex = toIndex - 1
                             Console.WriteLine("＠－１")
-                        ElseIf dgv.Rows(toIndex).Cells(0).Value = DataTypeList.SyomonSpace Then
+                        ElseIf dgv.Rows(toIndex).Cells(DispDataCol.DataType).Value = DataTypeList.SyomonSpace Then
                             toIndex = toIndex + 1
                             Console.WriteLine("＠＋１")
-                        ElseIf dgv.Rows(toIndex).Cells(0).Value = DataTypeList.SyomonAnswer Then
+                        ElseIf dgv.Rows(toIndex).Cells(DispDataCol.DataType).Value = DataTypeList.SyomonAnswer Then
                             toIndex = toIndex
                             Console.WriteLine("＠")
                         End If
-                    ElseIf dgv.Rows(toIndex).Cells(0).Value = DataTypeList.SyomonNo Then
+                    ElseIf dgv.Rows(toIndex).Cells(DispDataCol.DataType).Value = DataTypeList.SyomonNo Then
                         toIndex = toIndex
                         Console.WriteLine("△")
-                    ElseIf dgv.Rows(toIndex).Cells(0).Value = DataTypeList.SyomonSpace Then
+                    ElseIf dgv.Rows(toIndex).Cells(DispDataCol.DataType).Value = DataTypeList.SyomonSpace Then
                         toIndex = toIndex - 1
                         Console.WriteLine("△△")
-                    ElseIf dgv.Rows(toIndex).Cells(0).Value = DataTypeList.SyomonAnswer Then
+                    ElseIf dgv.Rows(toIndex).Cells(DispDataCol.DataType).Value = DataTypeList.SyomonAnswer Then
                         toIndex = toIndex - 2
                         Console.WriteLine("△△△")
                     End If
@@ -428,7 +428,7 @@ Partial Public Class uctlEditor
 
         'マウスが押されたときのMI.CurrentCell.RowIndexには
         'ドラッグされようとしている項目を入れておく
-        dataType = dgv.Rows(hti.RowIndex).Cells(0).Value
+        dataType = dgv.Rows(hti.RowIndex).Cells(DispDataCol.DataType).Value
 
         ' CurrentCell may already have been shifted by ShowEditMenu to the question's answer row.
         _ownBeginGrabRowIndex = dgv.CurrentCell.RowIndex
@@ -513,16 +513,16 @@ Partial Public Class uctlEditor
         Dim daimon As DataRow
 
         With dgv
-            _selectDaimonNo = .Rows(rowIndex).Cells(9).Value
-            _selectSyomonNo = .Rows(rowIndex).Cells(10).Value
-            _selectUniqueNo = .Rows(rowIndex).Cells(6).Value
+            _selectDaimonNo = .Rows(rowIndex).Cells(DispDataCol.DaimonNo).Value
+            _selectSyomonNo = .Rows(rowIndex).Cells(DispDataCol.SyomonNo).Value
+            _selectUniqueNo = .Rows(rowIndex).Cells(DispDataCol.UniqueNo).Value
 
             _moveDataMemo.SetMoveDataFromMemo(dgv, _selectDaimonNo, _selectSyomonNo)
 
             'イベントを発生させたcontrolを私モードから呼び出す
             ctrlEditMenu = IIf(dgv.Name = "dgvEditor", uctlEditMenu, UctlEditMenu2)
 
-            Select Case .Rows(rowIndex).Cells(0).Value
+            Select Case .Rows(rowIndex).Cells(DispDataCol.DataType).Value
                 Case DataTypeList.Name
                     ' A name row opens a menu only when _dispClassName is set.
                     If _dispClassName = True Then
@@ -549,7 +549,7 @@ Partial Public Class uctlEditor
 
                         .CurrentPattern = _myPatternNo
                     End With
-                    ctrlEditMenu.ShowMondaiEditMenu(.Rows(rowIndex).Cells(6).Value, _condition.科目)
+                    ctrlEditMenu.ShowMondaiEditMenu(.Rows(rowIndex).Cells(DispDataCol.UniqueNo).Value, _condition.科目)
                 ' Other row types hide both menus and skip the positioning.
                 Case Else
                     Me.uctlEditMenu.Visible = False
@@ -558,7 +558,7 @@ Partial Public Class uctlEditor
             End Select
 
             '解答欄に対するクリックでは行が増えるため、行をずらして対処
-            dataType = .Rows(rowIndex).Cells(0).Value
+            dataType = .Rows(rowIndex).Cells(DispDataCol.DataType).Value
             Select Case dataType
                 Case 5
                     .CurrentCell = .Rows(rowIndex + 2).Cells(columnIndex)

@@ -563,7 +563,7 @@ Partial Public Class uctlEditor
         ' Reads column index 6 of every row. Only positive numeric values are kept, each once, in
         ' the order they first appear. Cells without a positive numeric value are skipped.
         For ix As Integer = 0 To dgvEditor.Rows.Count - 1
-            value = dgvEditor.Rows(ix).Cells(6).Value
+            value = dgvEditor.Rows(ix).Cells(DispDataCol.UniqueNo).Value
             If IsNumeric(value) AndAlso Integer.Parse(value) > 0 Then
                 If Not uniqueNoList.Contains(value) Then
                     uniqueNoList.Add(value)

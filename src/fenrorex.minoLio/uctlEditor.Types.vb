@@ -488,7 +488,7 @@ Partial Public Class uctlEditor
 
         With dgv
             For i = 0 To dgv.Rows.Count - 1
-                If dgv.Rows(i).Cells(0).Value = DataTypeList.SyomonNo OrElse dgv.Rows(i).Cells(0).Value = DataTypeList.AnswerSyomon Then
+                If dgv.Rows(i).Cells(DispDataCol.DataType).Value = DataTypeList.SyomonNo OrElse dgv.Rows(i).Cells(DispDataCol.DataType).Value = DataTypeList.AnswerSyomon Then
                     dgv.Rows(i).Cells(DispDataCol.LeftSpace).Value = Nothing
                     dgv.Rows(i + 1).Cells(DispDataCol.LeftSpace).Value = Nothing
                     dgv.Rows(i + 2).Cells(DispDataCol.LeftSpace).Value = Nothing

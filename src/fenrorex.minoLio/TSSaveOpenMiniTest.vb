@@ -149,8 +149,6 @@ Public Class TSSaveOpenMiniTest
             _saveList = dt
         Catch ex As System.IO.FileNotFoundException
             _saveList = InitializedListData()
-        Catch ex As Exception
-            Throw
         End Try
     End Sub
 

@@ -137,8 +137,11 @@ Public Class WizardTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub NarrowingByConditionsLowersTheMaximumAndKeepsThePurpose()
+    ' The first two rows, clicked one by one or dragged over as one range (row, count pairs).
+    <Theory>
+    <InlineData(New Integer() {0, 1, 1, 1})>
+    <InlineData(New Integer() {0, 2})>
+    Public Sub NarrowingByConditionsLowersTheMaximumAndKeepsThePurpose(ByVal selections As Integer())
         EditorData.Install()
         Using m As New Modal(DialogResult.OK), w As frmWizard = ToVolume()
             Part(w, "_uctlVolume", "rbtAll").PerformClick()
@@ -148,8 +151,9 @@ Public Class WizardTests
                                              Find(Of RadioButton)(f, "rbnDetail1").Checked = True
                                              Dim sheet As FarPoint.Win.Spread.SheetView = Find(Of FarPoint.Win.Spread.FpSpread)(f, "spdList").ActiveSheet
                                              sheet.ClearSelection()
-                                             sheet.AddSelection(0, -1, 1, -1)
-                                             sheet.AddSelection(1, -1, 1, -1)
+                                             For i As Integer = 0 To selections.Length - 1 Step 2
+                                                 sheet.AddSelection(selections(i), -1, selections(i + 1), -1)
+                                             Next
                                              Find(Of Button)(f, "btnOK").PerformClick()
                                          End Sub)
             Part(total, "btnDetail").PerformClick()
@@ -158,24 +162,6 @@ Public Class WizardTests
             Assert.Equal("7", Part(total, "lblTotalCount").Text)
             ' The dialog disabled the wizard (under Mono) without unchecking its purpose
             Assert.Equal(TSConstants.TestType.Id.ミニテスト_こだわり作成, Part(w, "_uctlBook").SelectedObject)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub NarrowingKeepsEveryRowOfADragSelectedRange()
-        EditorData.Install()
-        Using m As New Modal(DialogResult.OK), w As frmWizard = ToVolume()
-            Part(w, "_uctlVolume", "rbtAll").PerformClick()
-            m.OnForm(Of frmVolumeDetail)(Sub(f)
-                                             Find(Of RadioButton)(f, "rbnDetail1").Checked = True
-                                             Dim sheet As FarPoint.Win.Spread.SheetView = Find(Of FarPoint.Win.Spread.FpSpread)(f, "spdList").ActiveSheet
-                                             sheet.ClearSelection()
-                                             sheet.AddSelection(0, -1, 2, -1)
-                                             Find(Of Button)(f, "btnOK").PerformClick()
-                                         End Sub)
-            Part(w, "_uctlVolume", "_uctlVolumeTotalCount", "btnDetail").PerformClick()
-            Dim narrowed As Hashtable = TSConditionData.GetInstance.絞込み条件１
-            Assert.Equal(New Object() {1, 1, 0}, New Object() {narrowed(1), narrowed(2), narrowed(3)})
         End Using
     End Sub
 

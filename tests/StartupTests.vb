@@ -68,6 +68,14 @@ Public Class StartupTests
         End Using
     End Sub
 
+    ' Each NEW TREASURE edition keeps its data in the folder of its own name.
+    <Theory>
+    <InlineData(TSConstants.Edition.Id.nt, TSConstants.ApplicationInfo.Id.nt)>
+    <InlineData(TSConstants.Edition.Id.nt3rd, TSConstants.ApplicationInfo.Id.nt3rd)>
+    Public Sub EachEditionKeepsItsDataInItsOwnFolder(ByVal edition As TSConstants.Edition.Id, ByVal folder As String)
+        Assert.Equal(folder, IO.Path.GetFileName(EditorData.Install(edition)))
+    End Sub
+
     <Fact>
     Public Sub TheBookListIsReadThroughTheCsvFallback()
         EditorData.Install()

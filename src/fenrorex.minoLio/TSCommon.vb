@@ -32,9 +32,9 @@ Public Class TSCommon
             ElseIf info.エディション() = TSConstants.Edition.Id.国語 Then
                 Return System.IO.Path.Combine(commonAppData, "brilaVelEditor_Jpn")
             ElseIf info.エディション() = TSConstants.Edition.Id.NT3RD Then
-                Return System.IO.Path.Combine(commonAppData, "brilaVelEditor_Nt")
-            Else
                 Return System.IO.Path.Combine(commonAppData, "brilaVelEditor_Nt3rd")
+            Else
+                Return System.IO.Path.Combine(commonAppData, "brilaVelEditor_Nt")
             End If
 
         End Get

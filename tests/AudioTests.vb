@@ -141,6 +141,7 @@ Public Class AudioTests
         IO.File.WriteAllText(files(1), "BB")
         Dim listen As String = IO.Path.Combine(dir, "listen.mp3")
 
+        Dim dialog As New frmAudioFileConditionSettingDialog()
         Using m As New Modal
             m.OnForm(Of frmAudioFileConditionSettingDialog)(
                 Sub(d)
@@ -148,9 +149,10 @@ Public Class AudioTests
                     ' clicked from the dialog's own loop: Mono's timer doesn't tick again while this runs
                     d.BeginInvoke(New MethodInvoker(AddressOf Member(Of Button)(d, "btnOutput").PerformClick))
                 End Sub).OnForm(Of Form)(Sub(f) AnswerSaveDialog(f, listen))
-            Assert.True(New frmAudioFileConditionSettingDialog().ShowOutpuDialog(files))
+            Assert.True(dialog.ShowOutpuDialog(files))
             Assert.Empty(m.Messages)
         End Using
+        Assert.Equal(CInt(frmAudioFileConditionSettingDialog.returnStatus.output), dialog.status)
 
         Dim expected As New List(Of Byte)
         For Each part As String In layout.Split(" "c)

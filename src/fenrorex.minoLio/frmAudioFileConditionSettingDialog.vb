@@ -174,7 +174,7 @@ Public Class frmAudioFileConditionSettingDialog
 
         End Using
 
-        _status = returnStatus.noOutput
+        _status = returnStatus.output
         Me.Close()
         Me.Dispose()
 

@@ -12,6 +12,7 @@ Public Class PreviewEditorTests
 
     Private Const Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Public
     Private Const SyomonNo As Integer = 5
+    Private Const SyomonAnswer As Integer = 7
     Private Const DaimonNo As Integer = 4
     Private Const NewPage As Integer = 23
 
@@ -19,8 +20,9 @@ Public Class PreviewEditorTests
     ''' The sample book's mini test as the wizard leaves it (こだわり作成, 単元で指定, 総出題数 8, two
     ''' patterns that may share questions), generated and previewed by the MDI. With a Modal, the
     ''' main window first opens its wizard at the book page, as at start, and the Modal closes it.
+    ''' A given book changes the book's questions before the test is made.
     ''' </summary>
-    Private Shared Function Preview(Optional ByVal subject As TSConstants.Subject.Id = TSConstants.Subject.Id.英語, Optional ByVal start As Modal = Nothing) As frmMainMDI
+    Private Shared Function Preview(Optional ByVal subject As TSConstants.Subject.Id = TSConstants.Subject.Id.英語, Optional ByVal start As Modal = Nothing, Optional ByVal book As Action(Of DataTable) = Nothing) As frmMainMDI
         EditorData.Install(If(subject = TSConstants.Subject.Id.国語, TSConstants.Edition.Id.国語社会, TSConstants.Edition.Id.英語))
         TSPageSetting.GetInstance.ReadCondition(TSConstants.SettingFilePathType.印刷設定)
         TSCommonSetting.GetInstance.ReadCondition(TSConstants.CommonSettingFilePathType.利用者設定)
@@ -41,6 +43,7 @@ Public Class PreviewEditorTests
         cond.書籍インストール先 = TSConstants.runMode.インストール状況
         cond.目的 = TSConstants.TestType.Id.単語_ミニテスト
         Assert.True(TSMiniTestFiles.GetInstance.LoadFiles(subject, "0001", "001", True))
+        If book IsNot Nothing Then book(TSMiniTestFiles.GetInstance.MondaiData.Data)
         Call New TSConditionDataCtrl().initCondition()
         cond.出題範囲指定方法 = TSConstants.conditionWay_range.範囲1指定
         cond.出題数指定方法 = TSConstants.conditionWay_volume.All
@@ -130,6 +133,27 @@ Public Class PreviewEditorTests
             Next
             Assert.True(Tool(mdi, "RenewToolStripButton").Enabled)
             Assert.Empty(m.Messages)
+            mdi.Dispose()
+        End Using
+    End Sub
+
+    ' Under one instruction, the 空所補充 questions show an answer blank and the 四択 ones none.
+    <Fact>
+    Public Sub EachAnswerRowShowsTheBlankOfItsOwnQuestion()
+        Using m As New Modal
+            Dim mdi As frmMainMDI = Preview(book:=Sub(questions)
+                                                      For Each r As DataRow In questions.Rows
+                                                          r("問題指示文") = 1
+                                                      Next
+                                                  End Sub)
+            Dim answers As List(Of DataGridViewRow) = Grid(Editor(mdi, 1)).Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Cells(0).Value = SyomonAnswer).ToList()
+            Assert.Contains(answers, Function(r) CInt(r.Cells(12).Value) = 0)
+            Assert.Contains(answers, Function(r) CInt(r.Cells(12).Value) <> 0)
+            For Each row As DataGridViewRow In answers
+                Dim img As Bitmap = CType(row.Cells(3).Value, Bitmap)
+                Dim drawn As Boolean = Enumerable.Range(0, img.Width).Any(Function(x) Enumerable.Range(0, img.Height).Any(Function(y) img.GetPixel(x, y).A > 0 AndAlso img.GetPixel(x, y).GetBrightness() < 0.5F))
+                Assert.Equal(CInt(row.Cells(12).Value) <> 0, drawn)
+            Next
             mdi.Dispose()
         End Using
     End Sub

@@ -271,13 +271,12 @@ Partial Public Class uctlEditor
                                         HorizonAnswerLength.Name(NullToZero(sR("解答欄の長さ"))))
                     End If
 
-                    ' The key uses the question format number, not answerStr. Answer rows with the
-                    ' same format number therefore share one image.
+                    ' The key is the answer-blank text, so rows with the same blank share one image.
                     AddDataTableRow(Mondai, 7, answerStr, _
                             sR("問題番号"), sR("単語番号"), sR("単語番号2"), _
                             sR("大問番号"), sR("小問番号"), sR("正解"), _
                             sR("解答欄の長さ"), sR("編集フラグ"), sR("重複フラグ"), _
-                            sR("他クラスフラグ"), 0, 0, CreateHashKey(DataTypeList.Answer, sR("設問形式番号")))
+                            sR("他クラスフラグ"), 0, 0, CreateHashKey(DataTypeList.Answer, answerStr))
                 End If
             Next
             ' One blank row follows each large question.

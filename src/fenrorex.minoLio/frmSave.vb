@@ -100,15 +100,16 @@ Public Class frmSave
         Next
 
         'コード変更ここから
+        Dim replacedRow As DataRow = Nothing
         If dupRowIndex >= 0 Then
             If MsgBox.MsgBoxOKCancel("指定したファイル名は既に存在します。" & vbNewLine & "既存のものと置き換えますか？") = Windows.Forms.DialogResult.Cancel Then
                 txtPath.Focus()
                 Exit Sub
             Else
                 ' Sheet row indexes are used directly as SaveList row indexes. This holds because
-                ' the sheet is bound to SaveList. The old entry is deleted before the new save
-                ' runs, so if Save then fails the replaced entry is already gone.
-                saveExe.Delete(saveExe.SaveList.Rows(dupRowIndex))
+                ' the sheet is bound to SaveList. The old entry is deleted only after the new save
+                ' succeeds, so a failed save keeps it.
+                replacedRow = saveExe.SaveList.Rows(dupRowIndex)
             End If
         End If
 
@@ -122,6 +123,9 @@ Public Class frmSave
                 MsgBox.MsgBoxErr("保存に失敗しました。")
                 Exit Sub
             End If
+        End If
+        If replacedRow IsNot Nothing Then
+            saveExe.Delete(replacedRow)
         End If
         'コード変更ここまで
 

@@ -202,6 +202,59 @@ Public Class WizardTests
         End Using
     End Sub
 
+    ' Counts that already pass the maximum (9): the edited row gives up what it has, down to 0, and
+    ' the total shows what is left over.
+    <Fact>
+    Public Sub AnEditedCountStopsAtZeroWhenTheOtherCountsAlreadyPassTheMaximum()
+        EditorData.Install()
+        Using m As New Modal(DialogResult.OK), w As frmWizard = ToVolume()
+            Part(w, "_uctlVolume", "rbtSpread").PerformClick()
+            Dim spd As FarPoint.Win.Spread.FpSpread = CType(Part(w, "_uctlVolume", "_uctlVolumeQuestionCount", "spdList"), FarPoint.Win.Spread.FpSpread)
+            spd.ActiveSheet.SetValue(1, 11, 12)
+            spd.ActiveSheet.SetActiveCell(0, 11)
+            spd.GetType().GetMethod("BeginEdit", Flags).Invoke(spd, Nothing)
+            spd.EditingControl.Text = "2"
+            spd.GetType().GetMethod("EndEdit", Flags).Invoke(spd, New Object() {True})
+            Assert.Equal(0, CInt(spd.ActiveSheet.GetValue(0, 11)))
+            Assert.Equal("12", Part(w, "_uctlVolume", "_uctlVolumeQuestionCount", "lblTotalCount").Text)
+        End Using
+    End Sub
+
+    ' 条件設定に戻る: the wizard opened again at the volume page keeps the questions picked one by
+    ' one and asks nothing.
+    <Fact>
+    Public Sub TheWizardOpenedAgainAtTheVolumePageKeepsTheQuestionsPickedOneByOne()
+        EditorData.Install()
+        Using m As New Modal(DialogResult.OK), w As New frmWizard
+            ' As in the main window: one wizard, shown at the book page, then at the volume page again
+            m.OnForm(Of frmWizard)(Sub(f)
+                                       Find(Of Button)(f, "btnNext").PerformClick()
+                                       Part(f, "_uctlRange", "rbnIndex").Checked = True
+                                       Part(f, "_uctlRange", "_uctlRangeTree1", "btnSelectAll").PerformClick()
+                                       Find(Of Button)(f, "btnNext").PerformClick()
+                                       Part(f, "_uctlVolume", "rbtSpread2").PerformClick()
+                                       Dim spd As FarPoint.Win.Spread.FpSpread = CType(Part(f, "_uctlVolume", "_uctlVolumeQuestionCount", "spdList"), FarPoint.Win.Spread.FpSpread)
+                                       spd.ActiveSheet.SetValue(0, 11, 1)
+                                       m.OnForm(Of frmQuestionSelect)(Sub(d)
+                                                                          Press(Find(Of FarPoint.Win.Spread.FpSpread)(d, "spdList"), 0, 0)
+                                                                          Find(Of Button)(d, "btnOK").PerformClick()
+                                                                      End Sub)
+                                       Press(spd, 0, 12)
+                                       Find(Of Button)(f, "btnNext").PerformClick()
+                                       Find(Of Button)(f, "btnMake").PerformClick()
+                                   End Sub)
+            Assert.Equal(TSConstants.wizardEndStatus.プレビュー表示, w.ShowForm())
+            Dim asked As Integer = m.Messages.Count
+            w.JumpTab = TSConstants.wizardTabIndex.問題数指定タブ
+            w.Show()
+            Dim list As FarPoint.Win.Spread.FpSpread = CType(Part(w, "_uctlVolume", "_uctlVolumeQuestionCount", "spdList"), FarPoint.Win.Spread.FpSpread)
+            Dim picked As String = CType(list.ActiveSheet.GetCellType(0, 12), FarPoint.Win.Spread.CellType.ButtonCellType).Text
+            Assert.Equal(asked, m.Messages.Count)
+            Assert.Equal(1, TSConditionData.GetInstance.個別に設定.Cast(Of Boolean).Count(Function(b) b))
+            Assert.Equal("1問選択中", picked)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub MakeWarnsAndStaysOpenWhileAConditionIsMissing()
         EditorData.Install()

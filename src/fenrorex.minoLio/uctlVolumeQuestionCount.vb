@@ -437,13 +437,14 @@ Public Class uctlVolumeQuestionCount
                 total += .GetValue(ii, column.count)
             Next
 
-            ' The edited row absorbs the whole excess. With MaxQNum 200, a total of 215 and the
-            ' active row at 30, the row becomes 30 - (215 - 200) = 15 and the total becomes 200.
+            ' The edited row absorbs the excess, down to 0. With MaxQNum 200, a total of 215 and
+            ' the active row at 30, the row becomes 30 - (215 - 200) = 15 and the total becomes
+            ' 200; at 10 the row becomes 0 and the total 205.
             If MaxQNum < total Then
                 cnt = CInt(.GetValue(.ActiveRowIndex, column.count))
-                newVal = cnt - (total - MaxQNum)
+                newVal = Math.Max(0, cnt - (total - MaxQNum))
                 .SetText(.ActiveRowIndex, column.count, newVal.ToString)
-                total = MaxQNum
+                total = total - cnt + newVal
             End If
         End With
         setlblTotalCount(total)
@@ -515,15 +516,17 @@ Public Class uctlVolumeQuestionCount
 
         Dim rbn As RadioButton
         rbn = CType(sender, RadioButton)
+        Dim isStoredLevel As Boolean = rbn Is If(_tsConditionData.目次項, rbnParagraph, If(_tsConditionData.目次節, rbnSection, rbnChapter))
 
         ' Changing the level regroups the rows, so individually picked questions are cleared.
-        ' Cancelling leaves both the level and the picks unchanged.
-        If _tsConditionData.個別に問題が設定されているか Then
+        ' Cancelling leaves both the level and the picks unchanged. The stored level (the one
+        ' loadIndexItem clicks) keeps the picks.
+        If Not isStoredLevel AndAlso _tsConditionData.個別に問題が設定されているか Then
             If MsgBoxOKCancel("個別に指定された問題がクリアされますがよろしいですか？") = Windows.Forms.DialogResult.Cancel Then
                 Exit Sub
             End If
         End If
-        _tsConditionData.個別設定問題クリア()
+        If Not isStoredLevel Then _tsConditionData.個別設定問題クリア()
 
         ' AutoCheck is off for these buttons, so exclusivity is kept by hand here.
         rbnChapter.Checked = False
@@ -716,8 +719,8 @@ Public Class uctlVolumeQuestionCount
             ' and chapter flags set. With nothing stored, the list falls back to chapter.
             If _tsConditionData.目次項 Then
                 rbnParagraph.Checked = True
-                ' PerformClick goes through rbnIndex_Click, which may ask about clearing
-                ' individual picks and then rebuilds the list.
+                ' PerformClick goes through rbnIndex_Click, which keeps the individual picks for
+                ' the stored level and rebuilds the list.
                 rbnParagraph.PerformClick()
             ElseIf _tsConditionData.目次節 Then
                 rbnSection.Checked = True

@@ -202,21 +202,38 @@ Public Class WizardTests
         End Using
     End Sub
 
-    ' Counts that already pass the maximum (9): the edited row gives up what it has, down to 0, and
-    ' the total shows what is left over.
+    ''' <summary>With the second row's count at other, types 2 into the first row's count cell.</summary>
+    Private Shared Sub TypeFirstCount(ByVal spd As FarPoint.Win.Spread.FpSpread, ByVal column As Integer, ByVal other As Integer)
+        spd.ActiveSheet.SetValue(1, column, other)
+        spd.ActiveSheet.SetActiveCell(0, column)
+        Application.DoEvents()
+        spd.GetType().GetMethod("BeginEdit", Flags).Invoke(spd, Nothing)
+        spd.EditingControl.Text = "2"
+        spd.GetType().GetMethod("EndEdit", Flags).Invoke(spd, New Object() {True})
+    End Sub
+
+    ' Counts that already pass the maximum (9 on the volume page, 200 on the easy page): the edited
+    ' row gives up what it has, down to 0, and the total shows what is left over.
     <Fact>
     Public Sub AnEditedCountStopsAtZeroWhenTheOtherCountsAlreadyPassTheMaximum()
         EditorData.Install()
         Using m As New Modal(DialogResult.OK), w As frmWizard = ToVolume()
             Part(w, "_uctlVolume", "rbtSpread").PerformClick()
-            Dim spd As FarPoint.Win.Spread.FpSpread = CType(Part(w, "_uctlVolume", "_uctlVolumeQuestionCount", "spdList"), FarPoint.Win.Spread.FpSpread)
-            spd.ActiveSheet.SetValue(1, 11, 12)
-            spd.ActiveSheet.SetActiveCell(0, 11)
-            spd.GetType().GetMethod("BeginEdit", Flags).Invoke(spd, Nothing)
-            spd.EditingControl.Text = "2"
-            spd.GetType().GetMethod("EndEdit", Flags).Invoke(spd, New Object() {True})
-            Assert.Equal(0, CInt(spd.ActiveSheet.GetValue(0, 11)))
-            Assert.Equal("12", Part(w, "_uctlVolume", "_uctlVolumeQuestionCount", "lblTotalCount").Text)
+            Dim counts As Object = Part(w, "_uctlVolume", "_uctlVolumeQuestionCount")
+            TypeFirstCount(CType(Part(counts, "spdList"), FarPoint.Win.Spread.FpSpread), 11, 12)
+            Assert.Equal(0, CInt(Part(counts, "spdList").ActiveSheet.GetValue(0, 11)))
+            Assert.Equal("12", Part(counts, "lblTotalCount").Text)
+        End Using
+        Using m As New Modal(DialogResult.OK), w As frmWizard = Open()
+            Part(w, "_uctlBook", "rbnEasy").PerformClick()
+            Find(Of Button)(w, "btnNext").PerformClick()
+            Dim easy As Object = Part(w, "_uctlEasy")
+            Part(easy, "UctlRangeTree1", "btnSelectAll").PerformClick()
+            Part(easy, "btnRange").PerformClick()
+            Part(easy, "rbtSpread").Checked = True
+            TypeFirstCount(CType(Part(easy, "spdList"), FarPoint.Win.Spread.FpSpread), 3, 203)
+            Assert.Equal(0, CInt(Part(easy, "spdList").ActiveSheet.GetValue(0, 3)))
+            Assert.Equal("203", Part(easy, "lblTotalCount").Text)
         End Using
     End Sub
 

@@ -316,11 +316,12 @@ Public Class uctlEasy
             Next
             If Me.MaxQNum < totalcount Then '出題数の最大値より大きい場合、最大値に変更
                 Dim QCount As Integer = CInt(.GetValue(.ActiveRowIndex, 3))
-                ' Reduces only the cell just edited by the overshoot. Example: MaxQNum 200, other
-                ' rows 180, this cell 50 gives a total of 230, so the cell becomes 50 - 30 = 20.
-                Dim setCount As Integer = QCount - (totalcount - Me.MaxQNum)
+                ' Reduces only the cell just edited by the overshoot, down to 0. Example: MaxQNum
+                ' 200, other rows 180, this cell 50 gives a total of 230, so the cell becomes
+                ' 50 - 30 = 20; with other rows at 210 the cell becomes 0 and the total 210.
+                Dim setCount As Integer = Math.Max(0, QCount - (totalcount - Me.MaxQNum))
                 .SetText(.ActiveRowIndex, 3, setCount)
-                totalcount = 200
+                totalcount = totalcount - QCount + setCount
             End If
         End With
 

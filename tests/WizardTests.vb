@@ -67,16 +67,22 @@ Public Class WizardTests
         Return w
     End Function
 
+    ''' <summary>Book (らくらく作成) → 次へ → the whole range: the easy page.</summary>
+    Private Shared Function ToEasy() As frmWizard
+        Dim w As frmWizard = Open()
+        Part(w, "_uctlBook", "rbnEasy").PerformClick()
+        Find(Of Button)(w, "btnNext").PerformClick()
+        Part(w, "_uctlEasy", "UctlRangeTree1", "btnSelectAll").PerformClick()
+        Part(w, "_uctlEasy", "btnRange").PerformClick()
+        Return w
+    End Function
+
     <Fact>
     Public Sub EasyCreateFromTheBookPageClosesWithThePreviewStatus()
         EditorData.Install()
-        Using m As New Modal(DialogResult.OK), w As frmWizard = Open()
-            Part(w, "_uctlBook", "rbnEasy").PerformClick()
-            Find(Of Button)(w, "btnNext").PerformClick()
+        Using m As New Modal(DialogResult.OK), w As frmWizard = ToEasy()
             Assert.Equal("[Easy]", Part(w, "_state").ToString)
             Dim easy As Object = Part(w, "_uctlEasy")
-            Part(easy, "UctlRangeTree1", "btnSelectAll").PerformClick()
-            Part(easy, "btnRange").PerformClick()
             Part(easy, "rbtAll").Checked = True
             Part(easy, "txtTotalNum").Value = 4
             Find(Of Button)(w, "btnMake").PerformClick()
@@ -91,12 +97,8 @@ Public Class WizardTests
     <Fact>
     Public Sub TheLastNumberTypedIntoThePatternBoxIsTheOneTheTestIsMadeWith()
         EditorData.Install()
-        Using m As New Modal(DialogResult.OK), w As frmWizard = Open()
-            Part(w, "_uctlBook", "rbnEasy").PerformClick()
-            Find(Of Button)(w, "btnNext").PerformClick()
+        Using m As New Modal(DialogResult.OK), w As frmWizard = ToEasy()
             Dim easy As Object = Part(w, "_uctlEasy")
-            Part(easy, "UctlRangeTree1", "btnSelectAll").PerformClick()
-            Part(easy, "btnRange").PerformClick()
             Part(easy, "rbtAll").Checked = True
             Part(easy, "txtTotalNum").Value = 4
             ' as a user types 3, Tab, then 1, Tab into the box: a key (WM_CHAR) into its edit box, then the focus moves on
@@ -224,12 +226,8 @@ Public Class WizardTests
             Assert.Equal(0, CInt(Part(counts, "spdList").ActiveSheet.GetValue(0, 11)))
             Assert.Equal("12", Part(counts, "lblTotalCount").Text)
         End Using
-        Using m As New Modal(DialogResult.OK), w As frmWizard = Open()
-            Part(w, "_uctlBook", "rbnEasy").PerformClick()
-            Find(Of Button)(w, "btnNext").PerformClick()
+        Using m As New Modal(DialogResult.OK), w As frmWizard = ToEasy()
             Dim easy As Object = Part(w, "_uctlEasy")
-            Part(easy, "UctlRangeTree1", "btnSelectAll").PerformClick()
-            Part(easy, "btnRange").PerformClick()
             Part(easy, "rbtSpread").Checked = True
             TypeFirstCount(CType(Part(easy, "spdList"), FarPoint.Win.Spread.FpSpread), 3, 203)
             Assert.Equal(0, CInt(Part(easy, "spdList").ActiveSheet.GetValue(0, 3)))

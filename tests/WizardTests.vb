@@ -235,12 +235,12 @@ Public Class WizardTests
         End Using
     End Sub
 
-    ' 条件設定に戻る: the wizard opened again at the volume page keeps the questions picked one by
-    ' one and asks nothing.
+    ' The questions picked one by one stay when a change of level is cancelled, and when 条件設定に戻る
+    ' opens the wizard again at the volume page, which asks nothing.
     <Fact>
     Public Sub TheWizardOpenedAgainAtTheVolumePageKeepsTheQuestionsPickedOneByOne()
         EditorData.Install()
-        Using m As New Modal(DialogResult.OK), w As New frmWizard
+        Using m As New Modal(Function(t) If(t.StartsWith("個別に指定"), DialogResult.Cancel, DialogResult.OK)), w As New frmWizard
             ' As in the main window: one wizard, shown at the book page, then at the volume page again
             m.OnForm(Of frmWizard)(Sub(f)
                                        Find(Of Button)(f, "btnNext").PerformClick()
@@ -255,6 +255,7 @@ Public Class WizardTests
                                                                           Find(Of Button)(d, "btnOK").PerformClick()
                                                                       End Sub)
                                        Press(spd, 0, 12)
+                                       Part(f, "_uctlVolume", "_uctlVolumeQuestionCount", "rbnSection").PerformClick()
                                        Find(Of Button)(f, "btnNext").PerformClick()
                                        Find(Of Button)(f, "btnMake").PerformClick()
                                    End Sub)
@@ -267,6 +268,7 @@ Public Class WizardTests
             Assert.Equal(asked, m.Messages.Count)
             Assert.Equal(1, TSConditionData.GetInstance.個別に設定.Cast(Of Boolean).Count(Function(b) b))
             Assert.Equal("1問選択中", picked)
+            Assert.False(TSConditionData.GetInstance.目次節)
         End Using
     End Sub
 

@@ -523,6 +523,8 @@ Public Class uctlVolumeQuestionCount
         ' loadIndexItem clicks) keeps the picks.
         If Not isStoredLevel AndAlso _tsConditionData.個別に問題が設定されているか Then
             If MsgBoxOKCancel("個別に指定された問題がクリアされますがよろしいですか？") = Windows.Forms.DialogResult.Cancel Then
+                ' Mono checks a clicked button even with AutoCheck off; the click is undone here.
+                rbn.Checked = False
                 Exit Sub
             End If
         End If

@@ -48,9 +48,9 @@ Public Class WizardTests
         Return w
     End Function
 
-    ''' <summary>Book → 次へ → 目次で指定 (all) → 次へ: the volume page.</summary>
-    Private Shared Function ToVolume() As frmWizard
-        Dim w As frmWizard = Open()
+    ''' <summary>Book → 次へ → 目次で指定 (all) → 次へ: the volume page, of a new wizard or of one shown at the book page.</summary>
+    Private Shared Function ToVolume(Optional ByVal w As frmWizard = Nothing) As frmWizard
+        If w Is Nothing Then w = Open()
         Find(Of Button)(w, "btnNext").PerformClick()
         Part(w, "_uctlRange", "rbnIndex").Checked = True
         Part(w, "_uctlRange", "_uctlRangeTree1", "btnSelectAll").PerformClick()
@@ -243,10 +243,7 @@ Public Class WizardTests
         Using m As New Modal(Function(t) If(t.StartsWith("個別に指定"), DialogResult.Cancel, DialogResult.OK)), w As New frmWizard
             ' As in the main window: one wizard, shown at the book page, then at the volume page again
             m.OnForm(Of frmWizard)(Sub(f)
-                                       Find(Of Button)(f, "btnNext").PerformClick()
-                                       Part(f, "_uctlRange", "rbnIndex").Checked = True
-                                       Part(f, "_uctlRange", "_uctlRangeTree1", "btnSelectAll").PerformClick()
-                                       Find(Of Button)(f, "btnNext").PerformClick()
+                                       ToVolume(f)
                                        Part(f, "_uctlVolume", "rbtSpread2").PerformClick()
                                        Dim spd As FarPoint.Win.Spread.FpSpread = CType(Part(f, "_uctlVolume", "_uctlVolumeQuestionCount", "spdList"), FarPoint.Win.Spread.FpSpread)
                                        spd.ActiveSheet.SetValue(0, 11, 1)
